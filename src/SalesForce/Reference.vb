@@ -1,0 +1,1631 @@
+Option Strict Off
+Option Explicit On
+
+Imports System
+Imports System.ComponentModel
+Imports System.Diagnostics
+Imports System.Web.Services
+Imports System.Web.Services.Protocols
+Imports System.Xml.Serialization
+
+Namespace SalesForce
+    
+    ''' <summary>
+    ''' AnonymousType together with XmlRoot makes this a top-level element in the partner namespace.
+    ''' As a SoapHeader subclass it is written into the SOAP header, not the message body.
+    ''' </summary>
+    <System.CodeDom.Compiler.GeneratedCodeAttribute("System.Xml", "4.0.30319.1"),  _
+     System.Xml.Serialization.XmlTypeAttribute(AnonymousType:=true, [Namespace]:="urn:partner.soap.sforce.com"),  _
+     System.Xml.Serialization.XmlRootAttribute([Namespace]:="urn:partner.soap.sforce.com", IsNullable:=false),  _
+     System.Serializable(),  _
+     System.Diagnostics.DebuggerStepThroughAttribute(),  _
+     System.ComponentModel.DesignerCategoryAttribute("code")>  _
+    Public Class LoginScopeHeader
+        Inherits System.Web.Services.Protocols.SoapHeader
+        
+        ''' <summary>
+        ''' Neither property here carries IsNullable, so a value left as Nothing is omitted from the
+        ''' header rather than sent as nil.
+        ''' </summary>
+        Private organizationIdField As String
+        
+        Private portalIdField As String
+        
+        Public Property organizationId() As String
+            Get
+                Return Me.organizationIdField
+            End Get
+            Set
+                Me.organizationIdField = value
+            End Set
+        End Property
+        
+        Public Property portalId() As String
+            Get
+                Return Me.portalIdField
+            End Get
+            Set
+                Me.portalIdField = value
+            End Set
+        End Property
+    End Class
+    
+    <System.CodeDom.Compiler.GeneratedCodeAttribute("System.Xml", "4.0.30319.1"),  _
+     System.Xml.Serialization.XmlTypeAttribute([Namespace]:="urn:partner.soap.sforce.com"),  _
+     System.Serializable(),  _
+     System.Diagnostics.DebuggerStepThroughAttribute(),  _
+     System.ComponentModel.DesignerCategoryAttribute("code")>  _
+    Public Class SendEmailError
+        
+        ''' <summary>
+        ''' XmlSerializer writes members in declaration order. Moving a property changes the element
+        ''' order in the XML, and this holds for every class here.
+        ''' </summary>
+        Private fieldsField() As String
+        
+        Private messageField As String
+        
+        ''' <summary>
+        ''' An enum value in the response that matches no StatusCode member makes deserialization
+        ''' throw InvalidOperationException. A missing element leaves the enum at its zero value.
+        ''' </summary>
+        Private statusCodeField As StatusCode
+        
+        Private targetObjectIdField As String
+        
+        ''' <summary>
+        ''' On an array, IsNullable applies to its entries: each Nothing item is written as its own
+        ''' nil fields element.
+        ''' </summary>
+        <System.Xml.Serialization.XmlElementAttribute("fields", IsNullable:=true)>  _
+        Public Property fields() As String()
+            Get
+                Return Me.fieldsField
+            End Get
+            Set
+                Me.fieldsField = value
+            End Set
+        End Property
+        
+        Public Property message() As String
+            Get
+                Return Me.messageField
+            End Get
+            Set
+                Me.messageField = value
+            End Set
+        End Property
+        
+        ''' <summary>
+        ''' This follows the same enum rule as StatusCode in SendEmailError: unknown text throws on
+        ''' read, and a missing element leaves the zero value.
+        ''' </summary>
+        Public Property statusCode() As StatusCode
+            Get
+                Return Me.statusCodeField
+            End Get
+            Set
+                Me.statusCodeField = value
+            End Set
+        End Property
+        
+        ''' <summary>
+        ''' A Nothing here is written as a nil element instead of being left out.
+        ''' </summary>
+        <System.Xml.Serialization.XmlElementAttribute(IsNullable:=true)>  _
+        Public Property targetObjectId() As String
+            Get
+                Return Me.targetObjectIdField
+            End Get
+            Set
+                Me.targetObjectIdField = value
+            End Set
+        End Property
+    End Class
+    
+    <System.CodeDom.Compiler.GeneratedCodeAttribute("System.Xml", "4.0.30319.1"),  _
+     System.Xml.Serialization.XmlTypeAttribute([Namespace]:="urn:partner.soap.sforce.com"),  _
+     System.Serializable(),  _
+     System.Diagnostics.DebuggerStepThroughAttribute(),  _
+     System.ComponentModel.DesignerCategoryAttribute("code")>  _
+    Public Class SendEmailResult
+        
+        Private errorsField() As SendEmailError
+        
+        Private successField As Boolean
+        
+        ''' <summary>
+        ''' The named XmlElement makes each error a repeated sibling element with no wrapper. When
+        ''' the response carries none, the array can be Nothing rather than empty, so check it
+        ''' before iterating.
+        ''' </summary>
+        <System.Xml.Serialization.XmlElementAttribute("errors")>  _
+        Public Property errors() As SendEmailError()
+            Get
+                Return Me.errorsField
+            End Get
+            Set
+                Me.errorsField = value
+            End Set
+        End Property
+        
+        ''' <summary>
+        ''' If the success element is missing on read, this stays False, so such a reply reads as a
+        ''' failure.
+        ''' </summary>
+        Public Property success() As Boolean
+            Get
+                Return Me.successField
+            End Get
+            Set
+                Me.successField = value
+            End Set
+        End Property
+    End Class
+    
+    <System.CodeDom.Compiler.GeneratedCodeAttribute("System.Xml", "4.0.30319.1"),  _
+     System.Xml.Serialization.XmlTypeAttribute([Namespace]:="urn:partner.soap.sforce.com"),  _
+     System.Serializable(),  _
+     System.Diagnostics.DebuggerStepThroughAttribute(),  _
+     System.ComponentModel.DesignerCategoryAttribute("code")>  _
+    Public Class EmailFileAttachment
+        
+        Private bodyField() As Byte
+        
+        Private contentTypeField As String
+        
+        Private fileNameField As String
+        
+        Private inlineField As Boolean
+        
+        Private inlineFieldSpecified As Boolean
+        
+        ''' <summary>
+        ''' The bytes travel as base64 text, which grows the payload by a third: a 3,000-byte file
+        ''' becomes 4,000 characters in the request. A Nothing body is sent as a nil element.
+        ''' </summary>
+        <System.Xml.Serialization.XmlElementAttribute(DataType:="base64Binary", IsNullable:=true)>  _
+        Public Property body() As Byte()
+            Get
+                Return Me.bodyField
+            End Get
+            Set
+                Me.bodyField = value
+            End Set
+        End Property
+        
+        <System.Xml.Serialization.XmlElementAttribute(IsNullable:=true)>  _
+        Public Property contentType() As String
+            Get
+                Return Me.contentTypeField
+            End Get
+            Set
+                Me.contentTypeField = value
+            End Set
+        End Property
+        
+        ''' <summary>
+        ''' There is no IsNullable here, so a Nothing file name is omitted from the request.
+        ''' </summary>
+        Public Property fileName() As String
+            Get
+                Return Me.fileNameField
+            End Get
+            Set
+                Me.fileNameField = value
+            End Set
+        End Property
+        
+        ''' <summary>
+        ''' This has no effect on the wire unless inlineSpecified is also True. A Boolean cannot be
+        ''' Nothing, so that flag is the only way to tell "not sent" apart from False.
+        ''' </summary>
+        Public Property inline() As Boolean
+            Get
+                Return Me.inlineField
+            End Get
+            Set
+                Me.inlineField = value
+            End Set
+        End Property
+        
+        ''' <summary>
+        ''' XmlSerializer pairs this flag with inline by name. While it is False the inline element
+        ''' is left out of the request whatever inline holds, so setting inline to True alone sends
+        ''' nothing. On reading, the serializer sets it True only when the element was present.
+        ''' </summary>
+        <System.Xml.Serialization.XmlIgnoreAttribute()>  _
+        Public Property inlineSpecified() As Boolean
+            Get
+                Return Me.inlineFieldSpecified
+            End Get
+            Set
+                Me.inlineFieldSpecified = value
+            End Set
+        End Property
+    End Class
+    
+    ''' <summary>
+    ''' The XmlInclude entries let a SingleEmailMessage or MassEmailMessage be written where an
+    ''' Email is declared, tagged with xsi:type. A new subclass with no XmlInclude here makes
+    ''' serialization fail with InvalidOperationException.
+    ''' </summary>
+    <System.CodeDom.Compiler.GeneratedCodeAttribute("System.Xml", "4.0.30319.1"),  _
+     System.Xml.Serialization.XmlTypeAttribute([Namespace]:="urn:partner.soap.sforce.com"),  _
+     System.Xml.Serialization.XmlIncludeAttribute(GetType(SingleEmailMessage)),  _
+     System.Xml.Serialization.XmlIncludeAttribute(GetType(MassEmailMessage)),  _
+     System.Serializable(),  _
+     System.Diagnostics.DebuggerStepThroughAttribute(),  _
+     System.ComponentModel.DesignerCategoryAttribute("code")>  _
+    Public Class Email
+        
+        ''' <summary>
+        ''' The Nullable types let each option stay unset instead of defaulting to False. Whether an
+        ''' unset value is omitted or sent as nil depends on the IsNullable setting of each
+        ''' property.
+        ''' </summary>
+        Private bccSenderField As System.Nullable(Of Boolean)
+        
+        Private emailPriorityField As System.Nullable(Of EmailPriority)
+        
+        Private replyToField As String
+        
+        Private saveAsActivityField As System.Nullable(Of Boolean)
+        
+        Private senderDisplayNameField As String
+        
+        Private subjectField As String
+        
+        Private useSignatureField As System.Nullable(Of Boolean)
+        
+        ''' <summary>
+        ''' With IsNullable, a Nothing here is still written, as an empty element marked
+        ''' xsi:nil="true", and is not left out. Every IsNullable member in this file behaves the
+        ''' same way.
+        ''' </summary>
+        <System.Xml.Serialization.XmlElementAttribute(IsNullable:=true)>  _
+        Public Property bccSender() As System.Nullable(Of Boolean)
+            Get
+                Return Me.bccSenderField
+            End Get
+            Set
+                Me.bccSenderField = value
+            End Set
+        End Property
+        
+        ''' <summary>
+        ''' A Nothing priority is sent as a nil element. An unknown priority name in a response
+        ''' makes deserialization throw.
+        ''' </summary>
+        <System.Xml.Serialization.XmlElementAttribute(IsNullable:=true)>  _
+        Public Property emailPriority() As System.Nullable(Of EmailPriority)
+            Get
+                Return Me.emailPriorityField
+            End Get
+            Set
+                Me.emailPriorityField = value
+            End Set
+        End Property
+        
+        <System.Xml.Serialization.XmlElementAttribute(IsNullable:=true)>  _
+        Public Property replyTo() As String
+            Get
+                Return Me.replyToField
+            End Get
+            Set
+                Me.replyToField = value
+            End Set
+        End Property
+        
+        <System.Xml.Serialization.XmlElementAttribute(IsNullable:=true)>  _
+        Public Property saveAsActivity() As System.Nullable(Of Boolean)
+            Get
+                Return Me.saveAsActivityField
+            End Get
+            Set
+                Me.saveAsActivityField = value
+            End Set
+        End Property
+        
+        <System.Xml.Serialization.XmlElementAttribute(IsNullable:=true)>  _
+        Public Property senderDisplayName() As String
+            Get
+                Return Me.senderDisplayNameField
+            End Get
+            Set
+                Me.senderDisplayNameField = value
+            End Set
+        End Property
+        
+        <System.Xml.Serialization.XmlElementAttribute(IsNullable:=true)>  _
+        Public Property subject() As String
+            Get
+                Return Me.subjectField
+            End Get
+            Set
+                Me.subjectField = value
+            End Set
+        End Property
+        
+        <System.Xml.Serialization.XmlElementAttribute(IsNullable:=true)>  _
+        Public Property useSignature() As System.Nullable(Of Boolean)
+            Get
+                Return Me.useSignatureField
+            End Get
+            Set
+                Me.useSignatureField = value
+            End Set
+        End Property
+    End Class
+    
+    <System.CodeDom.Compiler.GeneratedCodeAttribute("System.Xml", "4.0.30319.1"),  _
+     System.Xml.Serialization.XmlTypeAttribute([Namespace]:="urn:partner.soap.sforce.com"),  _
+     System.Serializable(),  _
+     System.Diagnostics.DebuggerStepThroughAttribute(),  _
+     System.ComponentModel.DesignerCategoryAttribute("code")>  _
+    Public Class SingleEmailMessage
+        Inherits Email
+        
+        Private bccAddressesField() As String
+        
+        Private ccAddressesField() As String
+        
+        Private charsetField As String
+        
+        Private documentAttachmentsField() As String
+        
+        Private htmlBodyField As String
+        
+        Private inReplyToField As String
+        
+        Private fileAttachmentsField() As EmailFileAttachment
+        
+        Private orgWideEmailAddressIdField As String
+        
+        Private plainTextBodyField As String
+        
+        Private referencesField As String
+        
+        Private targetObjectIdField As String
+        
+        Private templateIdField As String
+        
+        Private toAddressesField() As String
+        
+        Private whatIdField As String
+        
+        ''' <summary>
+        ''' Each address is a separate bccAddresses element. IsNullable lets a Nothing entry go out
+        ''' as a nil element, and ccAddresses and toAddresses behave the same way.
+        ''' </summary>
+        <System.Xml.Serialization.XmlElementAttribute("bccAddresses", IsNullable:=true)>  _
+        Public Property bccAddresses() As String()
+            Get
+                Return Me.bccAddressesField
+            End Get
+            Set
+                Me.bccAddressesField = value
+            End Set
+        End Property
+        
+        <System.Xml.Serialization.XmlElementAttribute("ccAddresses", IsNullable:=true)>  _
+        Public Property ccAddresses() As String()
+            Get
+                Return Me.ccAddressesField
+            End Get
+            Set
+                Me.ccAddressesField = value
+            End Set
+        End Property
+        
+        <System.Xml.Serialization.XmlElementAttribute(IsNullable:=true)>  _
+        Public Property charset() As String
+            Get
+                Return Me.charsetField
+            End Get
+            Set
+                Me.charsetField = value
+            End Set
+        End Property
+        
+        ''' <summary>
+        ''' This has no IsNullable, so it differs from the address arrays, and a Nothing array
+        ''' writes no documentAttachments elements at all.
+        ''' </summary>
+        <System.Xml.Serialization.XmlElementAttribute("documentAttachments")>  _
+        Public Property documentAttachments() As String()
+            Get
+                Return Me.documentAttachmentsField
+            End Get
+            Set
+                Me.documentAttachmentsField = value
+            End Set
+        End Property
+        
+        <System.Xml.Serialization.XmlElementAttribute(IsNullable:=true)>  _
+        Public Property htmlBody() As String
+            Get
+                Return Me.htmlBodyField
+            End Get
+            Set
+                Me.htmlBodyField = value
+            End Set
+        End Property
+        
+        <System.Xml.Serialization.XmlElementAttribute(IsNullable:=true)>  _
+        Public Property inReplyTo() As String
+            Get
+                Return Me.inReplyToField
+            End Get
+            Set
+                Me.inReplyToField = value
+            End Set
+        End Property
+        
+        ''' <summary>
+        ''' Each attachment is written as its own fileAttachments element, which carries the nested
+        ''' body, contentType, fileName and inline children.
+        ''' </summary>
+        <System.Xml.Serialization.XmlElementAttribute("fileAttachments")>  _
+        Public Property fileAttachments() As EmailFileAttachment()
+            Get
+                Return Me.fileAttachmentsField
+            End Get
+            Set
+                Me.fileAttachmentsField = value
+            End Set
+        End Property
+        
+        <System.Xml.Serialization.XmlElementAttribute(IsNullable:=true)>  _
+        Public Property orgWideEmailAddressId() As String
+            Get
+                Return Me.orgWideEmailAddressIdField
+            End Get
+            Set
+                Me.orgWideEmailAddressIdField = value
+            End Set
+        End Property
+        
+        <System.Xml.Serialization.XmlElementAttribute(IsNullable:=true)>  _
+        Public Property plainTextBody() As String
+            Get
+                Return Me.plainTextBodyField
+            End Get
+            Set
+                Me.plainTextBodyField = value
+            End Set
+        End Property
+        
+        <System.Xml.Serialization.XmlElementAttribute(IsNullable:=true)>  _
+        Public Property references() As String
+            Get
+                Return Me.referencesField
+            End Get
+            Set
+                Me.referencesField = value
+            End Set
+        End Property
+        
+        <System.Xml.Serialization.XmlElementAttribute(IsNullable:=true)>  _
+        Public Property targetObjectId() As String
+            Get
+                Return Me.targetObjectIdField
+            End Get
+            Set
+                Me.targetObjectIdField = value
+            End Set
+        End Property
+        
+        <System.Xml.Serialization.XmlElementAttribute(IsNullable:=true)>  _
+        Public Property templateId() As String
+            Get
+                Return Me.templateIdField
+            End Get
+            Set
+                Me.templateIdField = value
+            End Set
+        End Property
+        
+        <System.Xml.Serialization.XmlElementAttribute("toAddresses", IsNullable:=true)>  _
+        Public Property toAddresses() As String()
+            Get
+                Return Me.toAddressesField
+            End Get
+            Set
+                Me.toAddressesField = value
+            End Set
+        End Property
+        
+        <System.Xml.Serialization.XmlElementAttribute(IsNullable:=true)>  _
+        Public Property whatId() As String
+            Get
+                Return Me.whatIdField
+            End Get
+            Set
+                Me.whatIdField = value
+            End Set
+        End Property
+    End Class
+    
+    <System.CodeDom.Compiler.GeneratedCodeAttribute("System.Xml", "4.0.30319.1"),  _
+     System.Xml.Serialization.XmlTypeAttribute([Namespace]:="urn:partner.soap.sforce.com"),  _
+     System.Serializable(),  _
+     System.Diagnostics.DebuggerStepThroughAttribute(),  _
+     System.ComponentModel.DesignerCategoryAttribute("code")>  _
+    Public Class MassEmailMessage
+        Inherits Email
+        
+        Private descriptionField As String
+        
+        Private targetObjectIdsField() As String
+        
+        Private templateIdField As String
+        
+        Private whatIdsField() As String
+        
+        <System.Xml.Serialization.XmlElementAttribute(IsNullable:=true)>  _
+        Public Property description() As String
+            Get
+                Return Me.descriptionField
+            End Get
+            Set
+                Me.descriptionField = value
+            End Set
+        End Property
+        
+        ''' <summary>
+        ''' This has no IsNullable. A Nothing array writes no targetObjectIds elements, and whatIds
+        ''' follows the same rule.
+        ''' </summary>
+        <System.Xml.Serialization.XmlElementAttribute("targetObjectIds")>  _
+        Public Property targetObjectIds() As String()
+            Get
+                Return Me.targetObjectIdsField
+            End Get
+            Set
+                Me.targetObjectIdsField = value
+            End Set
+        End Property
+        
+        ''' <summary>
+        ''' Unlike SingleEmailMessage.templateId, this property has no IsNullable. Nothing omits the
+        ''' element rather than sending xsi:nil.
+        ''' </summary>
+        Public Property templateId() As String
+            Get
+                Return Me.templateIdField
+            End Get
+            Set
+                Me.templateIdField = value
+            End Set
+        End Property
+        
+        <System.Xml.Serialization.XmlElementAttribute("whatIds")>  _
+        Public Property whatIds() As String()
+            Get
+                Return Me.whatIdsField
+            End Get
+            Set
+                Me.whatIdsField = value
+            End Set
+        End Property
+    End Class
+    
+    <System.CodeDom.Compiler.GeneratedCodeAttribute("System.Xml", "4.0.30319.1"),  _
+     System.Xml.Serialization.XmlTypeAttribute([Namespace]:="urn:partner.soap.sforce.com"),  _
+     System.Serializable(),  _
+     System.Diagnostics.DebuggerStepThroughAttribute(),  _
+     System.ComponentModel.DesignerCategoryAttribute("code")>  _
+    Public Class ResetPasswordResult
+        
+        Private passwordField As String
+        
+        Public Property password() As String
+            Get
+                Return Me.passwordField
+            End Get
+            Set
+                Me.passwordField = value
+            End Set
+        End Property
+    End Class
+    
+    ''' <summary>
+    ''' This class has no members. It serializes as an empty element and carries nothing beyond the
+    ''' call having returned.
+    ''' </summary>
+    <System.CodeDom.Compiler.GeneratedCodeAttribute("System.Xml", "4.0.30319.1"),  _
+     System.Xml.Serialization.XmlTypeAttribute([Namespace]:="urn:partner.soap.sforce.com"),  _
+     System.Serializable(),  _
+     System.Diagnostics.DebuggerStepThroughAttribute(),  _
+     System.ComponentModel.DesignerCategoryAttribute("code")>  _
+    Public Class SetPasswordResult
+    End Class
+    
+    <System.CodeDom.Compiler.GeneratedCodeAttribute("System.Xml", "4.0.30319.1"),  _
+     System.Xml.Serialization.XmlTypeAttribute([Namespace]:="urn:partner.soap.sforce.com"),  _
+     System.Serializable(),  _
+     System.Diagnostics.DebuggerStepThroughAttribute(),  _
+     System.ComponentModel.DesignerCategoryAttribute("code")>  _
+    Public Class GetServerTimestampResult
+        
+        ''' <summary>
+        ''' A missing timestamp element leaves Date.MinValue rather than Nothing.
+        ''' </summary>
+        Private timestampField As Date
+        
+        Public Property timestamp() As Date
+            Get
+                Return Me.timestampField
+            End Get
+            Set
+                Me.timestampField = value
+            End Set
+        End Property
+    End Class
+    
+    <System.CodeDom.Compiler.GeneratedCodeAttribute("System.Xml", "4.0.30319.1"),  _
+     System.Xml.Serialization.XmlTypeAttribute([Namespace]:="urn:partner.soap.sforce.com"),  _
+     System.Serializable(),  _
+     System.Diagnostics.DebuggerStepThroughAttribute(),  _
+     System.ComponentModel.DesignerCategoryAttribute("code")>  _
+    Public Class SearchRecord
+        
+        ''' <summary>
+        ''' This property is declared as sObject, so the wrapped record's own children follow the
+        ''' sobject namespace rule given on that class.
+        ''' </summary>
+        Private recordField As sObject
+        
+        Public Property record() As sObject
+            Get
+                Return Me.recordField
+            End Get
+            Set
+                Me.recordField = value
+            End Set
+        End Property
+    End Class
+    
+    ''' <summary>
+    ''' This type's namespace differs from the rest. Its own child elements (type, fieldsToNull, Id)
+    ''' are read and written in the sobject namespace, while the element that holds a record
+    ''' (record, records) stays in the partner namespace.
+    ''' </summary>
+    <System.CodeDom.Compiler.GeneratedCodeAttribute("System.Xml", "4.0.30319.1"),  _
+     System.Xml.Serialization.XmlTypeAttribute([Namespace]:="urn:sobject.partner.soap.sforce.com"),  _
+     System.Serializable(),  _
+     System.Diagnostics.DebuggerStepThroughAttribute(),  _
+     System.ComponentModel.DesignerCategoryAttribute("code")>  _
+    Public Class sObject
+        
+        ''' <summary>
+        ''' There is no IsNullable here, so a Nothing type is omitted from the record instead of
+        ''' being sent as nil.
+        ''' </summary>
+        Private typeField As String
+        
+        Private fieldsToNullField() As String
+        
+        Private idField As String
+        
+        Private anyField() As System.Xml.XmlElement
+        
+        Public Property type() As String
+            Get
+                Return Me.typeField
+            End Get
+            Set
+                Me.typeField = value
+            End Set
+        End Property
+        
+        ''' <summary>
+        ''' Each name in this array becomes its own fieldsToNull element. A Nothing entry is written
+        ''' as a nil element, and a Nothing array writes no elements at all.
+        ''' </summary>
+        <System.Xml.Serialization.XmlElementAttribute("fieldsToNull", IsNullable:=true)>  _
+        Public Property fieldsToNull() As String()
+            Get
+                Return Me.fieldsToNullField
+            End Get
+            Set
+                Me.fieldsToNullField = value
+            End Set
+        End Property
+        
+        ''' <summary>
+        ''' Element names come from property names and are case-sensitive, so this one is matched as
+        ''' "Id" while DeletedRecord and the result classes use "id". Renaming a property that has
+        ''' no explicit element name changes the XML it reads and writes.
+        ''' </summary>
+        <System.Xml.Serialization.XmlElementAttribute(IsNullable:=true)>  _
+        Public Property Id() As String
+            Get
+                Return Me.idField
+            End Get
+            Set
+                Me.idField = value
+            End Set
+        End Property
+        
+        ''' <summary>
+        ''' Every child element that does not match type, fieldsToNull or Id in the sobject
+        ''' namespace lands here as raw XML. Record field values must be read and built as
+        ''' XmlElement nodes. On output they follow Id, in array order.
+        ''' </summary>
+        <System.Xml.Serialization.XmlAnyElementAttribute()>  _
+        Public Property Any() As System.Xml.XmlElement()
+            Get
+                Return Me.anyField
+            End Get
+            Set
+                Me.anyField = value
+            End Set
+        End Property
+    End Class
+    
+    <System.CodeDom.Compiler.GeneratedCodeAttribute("System.Xml", "4.0.30319.1"),  _
+     System.Xml.Serialization.XmlTypeAttribute([Namespace]:="urn:partner.soap.sforce.com"),  _
+     System.Serializable(),  _
+     System.Diagnostics.DebuggerStepThroughAttribute(),  _
+     System.ComponentModel.DesignerCategoryAttribute("code")>  _
+    Public Class SearchResult
+        
+        Private searchRecordsField() As SearchRecord
+        
+        Private sforceReservedField As String
+        
+        ''' <summary>
+        ''' These are repeated searchRecords elements with no wrapper. The array can be Nothing when
+        ''' the response holds no matches.
+        ''' </summary>
+        <System.Xml.Serialization.XmlElementAttribute("searchRecords")>  _
+        Public Property searchRecords() As SearchRecord()
+            Get
+                Return Me.searchRecordsField
+            End Get
+            Set
+                Me.searchRecordsField = value
+            End Set
+        End Property
+        
+        Public Property sforceReserved() As String
+            Get
+                Return Me.sforceReservedField
+            End Get
+            Set
+                Me.sforceReservedField = value
+            End Set
+        End Property
+    End Class
+    
+    <System.CodeDom.Compiler.GeneratedCodeAttribute("System.Xml", "4.0.30319.1"),  _
+     System.Xml.Serialization.XmlTypeAttribute([Namespace]:="urn:partner.soap.sforce.com"),  _
+     System.Serializable(),  _
+     System.Diagnostics.DebuggerStepThroughAttribute(),  _
+     System.ComponentModel.DesignerCategoryAttribute("code")>  _
+    Public Class QueryResult
+        
+        Private doneField As Boolean
+        
+        Private queryLocatorField As String
+        
+        Private recordsField() As sObject
+        
+        Private sizeField As Integer
+        
+        ''' <summary>
+        ''' A response without this element leaves it False.
+        ''' </summary>
+        Public Property done() As Boolean
+            Get
+                Return Me.doneField
+            End Get
+            Set
+                Me.doneField = value
+            End Set
+        End Property
+        
+        ''' <summary>
+        ''' A Nothing here is sent as a nil element rather than omitted.
+        ''' </summary>
+        <System.Xml.Serialization.XmlElementAttribute(IsNullable:=true)>  _
+        Public Property queryLocator() As String
+            Get
+                Return Me.queryLocatorField
+            End Get
+            Set
+                Me.queryLocatorField = value
+            End Set
+        End Property
+        
+        ''' <summary>
+        ''' Records arrive as repeated records elements with no wrapper. With IsNullable, a nil
+        ''' entry becomes a Nothing item, so check each element as well as the array itself.
+        ''' </summary>
+        <System.Xml.Serialization.XmlElementAttribute("records", IsNullable:=true)>  _
+        Public Property records() As sObject()
+            Get
+                Return Me.recordsField
+            End Get
+            Set
+                Me.recordsField = value
+            End Set
+        End Property
+        
+        ''' <summary>
+        ''' This count is taken from the response as sent and is never compared with records. With
+        ''' no size element it stays 0.
+        ''' </summary>
+        Public Property size() As Integer
+            Get
+                Return Me.sizeField
+            End Get
+            Set
+                Me.sizeField = value
+            End Set
+        End Property
+    End Class
+    
+    <System.CodeDom.Compiler.GeneratedCodeAttribute("System.Xml", "4.0.30319.1"),  _
+     System.Xml.Serialization.XmlTypeAttribute([Namespace]:="urn:partner.soap.sforce.com"),  _
+     System.Serializable(),  _
+     System.Diagnostics.DebuggerStepThroughAttribute(),  _
+     System.ComponentModel.DesignerCategoryAttribute("code")>  _
+    Public Class GetUpdatedResult
+        
+        ''' <summary>
+        ''' This can be Nothing when no ids are returned, so check it before iterating.
+        ''' </summary>
+        Private idsField() As String
+        
+        ''' <summary>
+        ''' Date is a value type. A missing element leaves Date.MinValue, which callers cannot tell
+        ''' apart from a real value without checking for it.
+        ''' </summary>
+        Private latestDateCoveredField As Date
+        
+        Private sforceReservedField As String
+        
+        <System.Xml.Serialization.XmlElementAttribute("ids")>  _
+        Public Property ids() As String()
+            Get
+                Return Me.idsField
+            End Get
+            Set
+                Me.idsField = value
+            End Set
+        End Property
+        
+        Public Property latestDateCovered() As Date
+            Get
+                Return Me.latestDateCoveredField
+            End Get
+            Set
+                Me.latestDateCoveredField = value
+            End Set
+        End Property
+        
+        Public Property sforceReserved() As String
+            Get
+                Return Me.sforceReservedField
+            End Get
+            Set
+                Me.sforceReservedField = value
+            End Set
+        End Property
+    End Class
+    
+    <System.CodeDom.Compiler.GeneratedCodeAttribute("System.Xml", "4.0.30319.1"),  _
+     System.Xml.Serialization.XmlTypeAttribute([Namespace]:="urn:partner.soap.sforce.com"),  _
+     System.Serializable(),  _
+     System.Diagnostics.DebuggerStepThroughAttribute(),  _
+     System.ComponentModel.DesignerCategoryAttribute("code")>  _
+    Public Class DeletedRecord
+        
+        Private deletedDateField As Date
+        
+        Private idField As String
+        
+        ''' <summary>
+        ''' A missing deletedDate element leaves Date.MinValue. The id element matched here is
+        ''' lowercase "id", unlike sObject.Id.
+        ''' </summary>
+        Public Property deletedDate() As Date
+            Get
+                Return Me.deletedDateField
+            End Get
+            Set
+                Me.deletedDateField = value
+            End Set
+        End Property
+        
+        Public Property id() As String
+            Get
+                Return Me.idField
+            End Get
+            Set
+                Me.idField = value
+            End Set
+        End Property
+    End Class
+    
+    <System.CodeDom.Compiler.GeneratedCodeAttribute("System.Xml", "4.0.30319.1"),  _
+     System.Xml.Serialization.XmlTypeAttribute([Namespace]:="urn:partner.soap.sforce.com"),  _
+     System.Serializable(),  _
+     System.Diagnostics.DebuggerStepThroughAttribute(),  _
+     System.ComponentModel.DesignerCategoryAttribute("code")>  _
+    Public Class GetDeletedResult
+        
+        ''' <summary>
+        ''' This can be Nothing when the response lists no deleted records, so check it before
+        ''' iterating.
+        ''' </summary>
+        Private deletedRecordsField() As DeletedRecord
+        
+        ''' <summary>
+        ''' Both dates in this class fall back to Date.MinValue when their elements are absent.
+        ''' </summary>
+        Private earliestDateAvailableField As Date
+        
+        Private latestDateCoveredField As Date
+        
+        Private sforceReservedField As String
+        
+        <System.Xml.Serialization.XmlElementAttribute("deletedRecords")>  _
+        Public Property deletedRecords() As DeletedRecord()
+            Get
+                Return Me.deletedRecordsField
+            End Get
+            Set
+                Me.deletedRecordsField = value
+            End Set
+        End Property
+        
+        Public Property earliestDateAvailable() As Date
+            Get
+                Return Me.earliestDateAvailableField
+            End Get
+            Set
+                Me.earliestDateAvailableField = value
+            End Set
+        End Property
+        
+        Public Property latestDateCovered() As Date
+            Get
+                Return Me.latestDateCoveredField
+            End Get
+            Set
+                Me.latestDateCoveredField = value
+            End Set
+        End Property
+        
+        Public Property sforceReserved() As String
+            Get
+                Return Me.sforceReservedField
+            End Get
+            Set
+                Me.sforceReservedField = value
+            End Set
+        End Property
+    End Class
+    
+    <System.CodeDom.Compiler.GeneratedCodeAttribute("System.Xml", "4.0.30319.1"),  _
+     System.Xml.Serialization.XmlTypeAttribute([Namespace]:="urn:partner.soap.sforce.com"),  _
+     System.Serializable(),  _
+     System.Diagnostics.DebuggerStepThroughAttribute(),  _
+     System.ComponentModel.DesignerCategoryAttribute("code")>  _
+    Public Class InvalidateSessionsResult
+        
+        ''' <summary>
+        ''' This can be Nothing when no errors are reported. A True success alone gives no error
+        ''' details.
+        ''' </summary>
+        Private errorsField() As [Error]
+        
+        Private successField As Boolean
+        
+        <System.Xml.Serialization.XmlElementAttribute("errors")>  _
+        Public Property errors() As [Error]()
+            Get
+                Return Me.errorsField
+            End Get
+            Set
+                Me.errorsField = value
+            End Set
+        End Property
+        
+        Public Property success() As Boolean
+            Get
+                Return Me.successField
+            End Get
+            Set
+                Me.successField = value
+            End Set
+        End Property
+    End Class
+    
+    ''' <summary>
+    ''' The brackets let the class take the name Error, which is a Visual Basic keyword. The XML
+    ''' type name is plain Error.
+    ''' </summary>
+    <System.CodeDom.Compiler.GeneratedCodeAttribute("System.Xml", "4.0.30319.1"),  _
+     System.Xml.Serialization.XmlTypeAttribute([Namespace]:="urn:partner.soap.sforce.com"),  _
+     System.Serializable(),  _
+     System.Diagnostics.DebuggerStepThroughAttribute(),  _
+     System.ComponentModel.DesignerCategoryAttribute("code")>  _
+    Public Class [Error]
+        
+        Private fieldsField() As String
+        
+        Private messageField As String
+        
+        Private statusCodeField As StatusCode
+        
+        <System.Xml.Serialization.XmlElementAttribute("fields", IsNullable:=true)>  _
+        Public Property fields() As String()
+            Get
+                Return Me.fieldsField
+            End Get
+            Set
+                Me.fieldsField = value
+            End Set
+        End Property
+        
+        Public Property message() As String
+            Get
+                Return Me.messageField
+            End Get
+            Set
+                Me.messageField = value
+            End Set
+        End Property
+        
+        Public Property statusCode() As StatusCode
+            Get
+                Return Me.statusCodeField
+            End Get
+            Set
+                Me.statusCodeField = value
+            End Set
+        End Property
+    End Class
+    
+    <System.CodeDom.Compiler.GeneratedCodeAttribute("System.Xml", "4.0.30319.1"),  _
+     System.Xml.Serialization.XmlTypeAttribute([Namespace]:="urn:partner.soap.sforce.com"),  _
+     System.Serializable(),  _
+     System.Diagnostics.DebuggerStepThroughAttribute(),  _
+     System.ComponentModel.DesignerCategoryAttribute("code")>  _
+    Public Class LeadConvertResult
+        
+        Private accountIdField As String
+        
+        Private contactIdField As String
+        
+        Private errorsField() As [Error]
+        
+        Private leadIdField As String
+        
+        Private opportunityIdField As String
+        
+        Private successField As Boolean
+        
+        ''' <summary>
+        ''' Each of the four ids in this class is marked IsNullable, so the response can carry nil
+        ''' for any of them and the property then reads as Nothing.
+        ''' </summary>
+        <System.Xml.Serialization.XmlElementAttribute(IsNullable:=true)>  _
+        Public Property accountId() As String
+            Get
+                Return Me.accountIdField
+            End Get
+            Set
+                Me.accountIdField = value
+            End Set
+        End Property
+        
+        <System.Xml.Serialization.XmlElementAttribute(IsNullable:=true)>  _
+        Public Property contactId() As String
+            Get
+                Return Me.contactIdField
+            End Get
+            Set
+                Me.contactIdField = value
+            End Set
+        End Property
+        
+        <System.Xml.Serialization.XmlElementAttribute("errors")>  _
+        Public Property errors() As [Error]()
+            Get
+                Return Me.errorsField
+            End Get
+            Set
+                Me.errorsField = value
+            End Set
+        End Property
+        
+        <System.Xml.Serialization.XmlElementAttribute(IsNullable:=true)>  _
+        Public Property leadId() As String
+            Get
+                Return Me.leadIdField
+            End Get
+            Set
+                Me.leadIdField = value
+            End Set
+        End Property
+        
+        <System.Xml.Serialization.XmlElementAttribute(IsNullable:=true)>  _
+        Public Property opportunityId() As String
+            Get
+                Return Me.opportunityIdField
+            End Get
+            Set
+                Me.opportunityIdField = value
+            End Set
+        End Property
+        
+        Public Property success() As Boolean
+            Get
+                Return Me.successField
+            End Get
+            Set
+                Me.successField = value
+            End Set
+        End Property
+    End Class
+    
+    <System.CodeDom.Compiler.GeneratedCodeAttribute("System.Xml", "4.0.30319.1"),  _
+     System.Xml.Serialization.XmlTypeAttribute([Namespace]:="urn:partner.soap.sforce.com"),  _
+     System.Serializable(),  _
+     System.Diagnostics.DebuggerStepThroughAttribute(),  _
+     System.ComponentModel.DesignerCategoryAttribute("code")>  _
+    Public Class LeadConvert
+        
+        Private accountIdField As String
+        
+        Private contactIdField As String
+        
+        Private convertedStatusField As String
+        
+        ''' <summary>
+        ''' The three Booleans in this class cannot be Nothing and have no Specified flag, so they
+        ''' are always sent. A caller that never sets them sends false for each.
+        ''' </summary>
+        Private doNotCreateOpportunityField As Boolean
+        
+        Private leadIdField As String
+        
+        Private opportunityNameField As String
+        
+        Private overwriteLeadSourceField As Boolean
+        
+        Private ownerIdField As String
+        
+        Private sendNotificationEmailField As Boolean
+        
+        <System.Xml.Serialization.XmlElementAttribute(IsNullable:=true)>  _
+        Public Property accountId() As String
+            Get
+                Return Me.accountIdField
+            End Get
+            Set
+                Me.accountIdField = value
+            End Set
+        End Property
+        
+        <System.Xml.Serialization.XmlElementAttribute(IsNullable:=true)>  _
+        Public Property contactId() As String
+            Get
+                Return Me.contactIdField
+            End Get
+            Set
+                Me.contactIdField = value
+            End Set
+        End Property
+        
+        ''' <summary>
+        ''' This has no IsNullable, and neither does leadId. Leaving either as Nothing drops the
+        ''' element entirely instead of sending nil.
+        ''' </summary>
+        Public Property convertedStatus() As String
+            Get
+                Return Me.convertedStatusField
+            End Get
+            Set
+                Me.convertedStatusField = value
+            End Set
+        End Property
+        
+        Public Property doNotCreateOpportunity() As Boolean
+            Get
+                Return Me.doNotCreateOpportunityField
+            End Get
+            Set
+                Me.doNotCreateOpportunityField = value
+            End Set
+        End Property
+        
+        Public Property leadId() As String
+            Get
+                Return Me.leadIdField
+            End Get
+            Set
+                Me.leadIdField = value
+            End Set
+        End Property
+        
+        <System.Xml.Serialization.XmlElementAttribute(IsNullable:=true)>  _
+        Public Property opportunityName() As String
+            Get
+                Return Me.opportunityNameField
+            End Get
+            Set
+                Me.opportunityNameField = value
+            End Set
+        End Property
+        
+        Public Property overwriteLeadSource() As Boolean
+            Get
+                Return Me.overwriteLeadSourceField
+            End Get
+            Set
+                Me.overwriteLeadSourceField = value
+            End Set
+        End Property
+        
+        <System.Xml.Serialization.XmlElementAttribute(IsNullable:=true)>  _
+        Public Property ownerId() As String
+            Get
+                Return Me.ownerIdField
+            End Get
+            Set
+                Me.ownerIdField = value
+            End Set
+        End Property
+        
+        Public Property sendNotificationEmail() As Boolean
+            Get
+                Return Me.sendNotificationEmailField
+            End Get
+            Set
+                Me.sendNotificationEmailField = value
+            End Set
+        End Property
+    End Class
+    
+    <System.CodeDom.Compiler.GeneratedCodeAttribute("System.Xml", "4.0.30319.1"),  _
+     System.Xml.Serialization.XmlTypeAttribute([Namespace]:="urn:partner.soap.sforce.com"),  _
+     System.Serializable(),  _
+     System.Diagnostics.DebuggerStepThroughAttribute(),  _
+     System.ComponentModel.DesignerCategoryAttribute("code")>  _
+    Public Class ProcessResult
+        
+        Private actorIdsField() As String
+        
+        Private entityIdField As String
+        
+        Private errorsField() As [Error]
+        
+        Private instanceIdField As String
+        
+        Private instanceStatusField As String
+        
+        Private newWorkitemIdsField() As String
+        
+        Private successField As Boolean
+        
+        ''' <summary>
+        ''' This has no IsNullable, unlike newWorkitemIds below. A Nothing array writes no actorIds
+        ''' elements.
+        ''' </summary>
+        <System.Xml.Serialization.XmlElementAttribute("actorIds")>  _
+        Public Property actorIds() As String()
+            Get
+                Return Me.actorIdsField
+            End Get
+            Set
+                Me.actorIdsField = value
+            End Set
+        End Property
+        
+        <System.Xml.Serialization.XmlElementAttribute(IsNullable:=true)>  _
+        Public Property entityId() As String
+            Get
+                Return Me.entityIdField
+            End Get
+            Set
+                Me.entityIdField = value
+            End Set
+        End Property
+        
+        <System.Xml.Serialization.XmlElementAttribute("errors")>  _
+        Public Property errors() As [Error]()
+            Get
+                Return Me.errorsField
+            End Get
+            Set
+                Me.errorsField = value
+            End Set
+        End Property
+        
+        <System.Xml.Serialization.XmlElementAttribute(IsNullable:=true)>  _
+        Public Property instanceId() As String
+            Get
+                Return Me.instanceIdField
+            End Get
+            Set
+                Me.instanceIdField = value
+            End Set
+        End Property
+        
+        <System.Xml.Serialization.XmlElementAttribute(IsNullable:=true)>  _
+        Public Property instanceStatus() As String
+            Get
+                Return Me.instanceStatusField
+            End Get
+            Set
+                Me.instanceStatusField = value
+            End Set
+        End Property
+        
+        ''' <summary>
+        ''' IsNullable applies to the entries: a Nothing item is written as a nil newWorkitemIds
+        ''' element.
+        ''' </summary>
+        <System.Xml.Serialization.XmlElementAttribute("newWorkitemIds", IsNullable:=true)>  _
+        Public Property newWorkitemIds() As String()
+            Get
+                Return Me.newWorkitemIdsField
+            End Get
+            Set
+                Me.newWorkitemIdsField = value
+            End Set
+        End Property
+        
+        Public Property success() As Boolean
+            Get
+                Return Me.successField
+            End Get
+            Set
+                Me.successField = value
+            End Set
+        End Property
+    End Class
+    
+    ''' <summary>
+    ''' This follows the same rule as Email. Each subclass passed where a ProcessRequest is declared
+    ''' must be listed in an XmlInclude, or the serializer rejects it.
+    ''' </summary>
+    <System.CodeDom.Compiler.GeneratedCodeAttribute("System.Xml", "4.0.30319.1"),  _
+     System.Xml.Serialization.XmlTypeAttribute([Namespace]:="urn:partner.soap.sforce.com"),  _
+     System.Xml.Serialization.XmlIncludeAttribute(GetType(ProcessWorkitemRequest)),  _
+     System.Xml.Serialization.XmlIncludeAttribute(GetType(ProcessSubmitRequest)),  _
+     System.Serializable(),  _
+     System.Diagnostics.DebuggerStepThroughAttribute(),  _
+     System.ComponentModel.DesignerCategoryAttribute("code")>  _
+    Public Class ProcessRequest
+        
+        Private commentsField As String
+        
+        Private nextApproverIdsField() As String
+        
+        <System.Xml.Serialization.XmlElementAttribute(IsNullable:=true)>  _
+        Public Property comments() As String
+            Get
+                Return Me.commentsField
+            End Get
+            Set
+                Me.commentsField = value
+            End Set
+        End Property
+        
+        ''' <summary>
+        ''' Each approver id becomes its own nextApproverIds element. A Nothing entry goes out as
+        ''' nil, while a Nothing array sends no element.
+        ''' </summary>
+        <System.Xml.Serialization.XmlElementAttribute("nextApproverIds", IsNullable:=true)>  _
+        Public Property nextApproverIds() As String()
+            Get
+                Return Me.nextApproverIdsField
+            End Get
+            Set
+                Me.nextApproverIdsField = value
+            End Set
+        End Property
+    End Class
+    
+    <System.CodeDom.Compiler.GeneratedCodeAttribute("System.Xml", "4.0.30319.1"),  _
+     System.Xml.Serialization.XmlTypeAttribute([Namespace]:="urn:partner.soap.sforce.com"),  _
+     System.Serializable(),  _
+     System.Diagnostics.DebuggerStepThroughAttribute(),  _
+     System.ComponentModel.DesignerCategoryAttribute("code")>  _
+    Public Class ProcessWorkitemRequest
+        Inherits ProcessRequest
+        
+        ''' <summary>
+        ''' Neither action nor workitemId carries IsNullable, so leaving either as Nothing omits
+        ''' that element from the request.
+        ''' </summary>
+        Private actionField As String
+        
+        Private workitemIdField As String
+        
+        Public Property action() As String
+            Get
+                Return Me.actionField
+            End Get
+            Set
+                Me.actionField = value
+            End Set
+        End Property
+        
+        Public Property workitemId() As String
+            Get
+                Return Me.workitemIdField
+            End Get
+            Set
+                Me.workitemIdField = value
+            End Set
+        End Property
+    End Class
+    
+    <System.CodeDom.Compiler.GeneratedCodeAttribute("System.Xml", "4.0.30319.1"),  _
+     System.Xml.Serialization.XmlTypeAttribute([Namespace]:="urn:partner.soap.sforce.com"),  _
+     System.Serializable(),  _
+     System.Diagnostics.DebuggerStepThroughAttribute(),  _
+     System.ComponentModel.DesignerCategoryAttribute("code")>  _
+    Public Class ProcessSubmitRequest
+        Inherits ProcessRequest
+        
+        Private objectIdField As String
+        
+        ''' <summary>
+        ''' There is no IsNullable here, so a Nothing objectId is omitted rather than sent as nil.
+        ''' </summary>
+        Public Property objectId() As String
+            Get
+                Return Me.objectIdField
+            End Get
+            Set
+                Me.objectIdField = value
+            End Set
+        End Property
+    End Class
+    
+    <System.CodeDom.Compiler.GeneratedCodeAttribute("System.Xml", "4.0.30319.1"),  _
+     System.Xml.Serialization.XmlTypeAttribute([Namespace]:="urn:partner.soap.sforce.com"),  _
+     System.Serializable(),  _
+     System.Diagnostics.DebuggerStepThroughAttribute(),  _
+     System.ComponentModel.DesignerCategoryAttribute("code")>  _
+    Public Class EmptyRecycleBinResult
+        
+        Private errorsField() As [Error]
+        
+        Private idField As String
+        
+        Private successField As Boolean
+        
+        <System.Xml.Serialization.XmlElementAttribute("errors")>  _
+        Public Property errors() As [Error]()
+            Get
+                Return Me.errorsField
+            End Get
+            Set
+                Me.errorsField = value
+            End Set
+        End Property
+        
+        <System.Xml.Serialization.XmlElementAttribute(IsNullable:=true)>  _
+        Public Property id() As String
+            Get
+                Return Me.idField
+            End Get
+            Set
+                Me.idField = value
+            End Set
+        End Property
+        
+        ''' <summary>
+        ''' As in the other result classes, a missing success element leaves False.
+        ''' </summary>
+        Public Property success() As Boolean
+            Get
+                Return Me.successField
+            End Get
+            Set
+                Me.successField = value
+            End Set
+        End Property
+    End Class
+    
+    <System.CodeDom.Compiler.GeneratedCodeAttribute("System.Xml", "4.0.30319.1"),  _
+     System.Xml.Serialization.XmlTypeAttribute([Namespace]:="urn:partner.soap.sforce.com"),  _
+     System.Serializable(),  _
+     System.Diagnostics.DebuggerStepThroughAttribute(),  _
+     System.ComponentModel.DesignerCategoryAttribute("code")>  _
+    Public Class UndeleteResult
+        
+        Private errorsField() As [Error]
+        
+        Private idField As String
+        
+        Private successField As Boolean
+        
+        <System.Xml.Serialization.XmlElementAttribute("errors")>  _
+        Public Property errors() As [Error]()
+            Get
+                Return Me.errorsField
+            End Get
+            Set
+                Me.errorsField = value
+            End Set
+        End Property
+        
+        <System.Xml.Serialization.XmlElementAttribute(IsNullable:=true)>  _
+        Public Property id() As String
+            Get
+                Return Me.idField
+            End Get
+            Set
+                Me.idField = value
+            End Set
+        End Property
+        
+        Public Property success() As Boolean
+            Get
+                Return Me.successField
+            End Get
+            Set
+                Me.successField = value
+            End Set
+        End Property
+    End Class
+    
+    <System.CodeDom.Compiler.GeneratedCodeAttribute("System.Xml", "4.0.30319.1"),  _
+     System.Xml.Serialization.XmlTypeAttribute([Namespace]:="urn:partner.soap.sforce.com"),  _
+     System.Serializable(),  _
+     System.Diagnostics.DebuggerStepThroughAttribute(),  _
+     System.ComponentModel.DesignerCategoryAttribute("code")>  _
+    Public Class DeleteResult
+        
+        Private errorsField() As [Error]
+        
+        Private idField As String
+        
+        Private successField As Boolean
+        
+        ''' <summary>
+        ''' Unlike the other errors arrays, this one has IsNullable, so a Nothing entry inside the
+        ''' array is written and read as a nil element.
+        ''' </summary>
+        <System.Xml.Serialization.XmlElementAttribute("errors", IsNullable:=true)>  _
+        Public Property errors() As [Error]()
+            Get
+                Return Me.errorsField
+            End Get
+            Set
+                Me.errorsField = value
+            End Set
+        End Property
+        
+        <System.Xml.Serialization.XmlElementAttribute(IsNullable:=true)>  _
+        Public Property id() As String
+            Get
+                Return Me.idField
+            End Get
+            Set
+                Me.idField = value
+            End Set
+        End Property
+        
+        Public Property success() As Boolean
+            Get
+                Return Me.successField
+            End Get
+            Set
+                Me.successField = value
+            End Set
+        End Property
+    End Class
+End Namespace
