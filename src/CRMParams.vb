@@ -13,7 +13,7 @@ Imports System.IO
             Dim arg As String
             Dim q() As String
 
-            q = data.Split(vbCrLf)
+            q = data.Split(New Char() {vbCr, vbLf})
 
             properties = New Hashtable
 

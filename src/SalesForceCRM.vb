@@ -1,6 +1,6 @@
 Imports System.Xml
 Imports System.Text
-Imports COMCRM.CRMError
+Imports LANRATIX.COMCRM.CRMError
 Imports LANRATIX.Globals
 Imports System.Web.Services.Protocols
 Imports System.IO
