@@ -463,7 +463,7 @@ Imports System.Text
     End Function
 
     ''' <summary>
-    ''' "fields" is read before the removals. Without it, default columns are used, and "value"
+    ''' "fields" is removed first, so it never becomes a condition. Without it, default columns are used, and "value"
     ''' is matched with Like, joined by Or, against the name, email and website (plus company
     ''' for leads). For entity types other than lead, account and contact, only useor is set, so
     ''' the filter has no conditions.
@@ -472,7 +472,7 @@ Imports System.Text
         Try
             Dim qry As New Query.QueryExpression
             Dim flds() As String
-            Dim fields As String = SearchParams.Item("fields")
+            Dim fields As String = SearchParams.Remove("fields")
             LastRetrieved = RetrievedFor.Search
 
             Dim reqid As String = SearchParams.Remove("RequestID")
