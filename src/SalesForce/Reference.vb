@@ -10,6 +10,247 @@ Imports System.Xml.Serialization
 
 Namespace SalesForce
     
+    <System.CodeDom.Compiler.GeneratedCodeAttribute("System.Web.Services", "4.0.30319.1"),  _
+     System.Diagnostics.DebuggerStepThroughAttribute(),  _
+     System.ComponentModel.DesignerCategoryAttribute("code"),  _
+     System.Web.Services.WebServiceBindingAttribute(Name:="SoapBinding", [Namespace]:="urn:partner.soap.sforce.com")>  _
+    Public Class SforceService
+        Inherits System.Web.Services.Protocols.SoapHttpClientProtocol
+        
+        Private sessionHeaderValueField As SessionHeader
+        
+        Private assignmentRuleHeaderValueField As AssignmentRuleHeader
+        
+        Private emailHeaderValueField As EmailHeader
+        
+        Private loginOperationCompleted As System.Threading.SendOrPostCallback
+        
+        Private createOperationCompleted As System.Threading.SendOrPostCallback
+        
+        Private upsertOperationCompleted As System.Threading.SendOrPostCallback
+        
+        Private updateOperationCompleted As System.Threading.SendOrPostCallback
+        
+        Private retrieveOperationCompleted As System.Threading.SendOrPostCallback
+        
+        Private queryOperationCompleted As System.Threading.SendOrPostCallback
+        
+        Private convertLeadOperationCompleted As System.Threading.SendOrPostCallback
+        
+        Public Sub New()
+            MyBase.New
+            Me.Url = Global.LANRATIX.My.MySettings.Default.LANRATIX_SalesForce_SforceService
+        End Sub
+        
+        Public Property SessionHeaderValue() As SessionHeader
+            Get
+                Return Me.sessionHeaderValueField
+            End Get
+            Set
+                Me.sessionHeaderValueField = value
+            End Set
+        End Property
+        
+        Public Property AssignmentRuleHeaderValue() As AssignmentRuleHeader
+            Get
+                Return Me.assignmentRuleHeaderValueField
+            End Get
+            Set
+                Me.assignmentRuleHeaderValueField = value
+            End Set
+        End Property
+        
+        Public Property EmailHeaderValue() As EmailHeader
+            Get
+                Return Me.emailHeaderValueField
+            End Get
+            Set
+                Me.emailHeaderValueField = value
+            End Set
+        End Property
+        
+        Public Event loginCompleted As loginCompletedEventHandler
+        
+        Public Event createCompleted As createCompletedEventHandler
+        
+        Public Event upsertCompleted As upsertCompletedEventHandler
+        
+        Public Event updateCompleted As updateCompletedEventHandler
+        
+        Public Event retrieveCompleted As retrieveCompletedEventHandler
+        
+        Public Event queryCompleted As queryCompletedEventHandler
+        
+        Public Event convertLeadCompleted As convertLeadCompletedEventHandler
+        
+        <System.Web.Services.Protocols.SoapDocumentMethodAttribute("", RequestNamespace:="urn:partner.soap.sforce.com", ResponseNamespace:="urn:partner.soap.sforce.com", Use:=System.Web.Services.Description.SoapBindingUse.Literal, ParameterStyle:=System.Web.Services.Protocols.SoapParameterStyle.Wrapped)>  _
+        Public Function login(ByVal username As String, ByVal password As String) As <System.Xml.Serialization.XmlElementAttribute("result")> LoginResult
+            Dim results() As Object = Me.Invoke("login", New Object() {username, password})
+            Return CType(results(0),LoginResult)
+        End Function
+        
+        Public Sub loginAsync(ByVal username As String, ByVal password As String, ByVal userState As Object)
+            If (Me.loginOperationCompleted Is Nothing) Then
+                Me.loginOperationCompleted = AddressOf Me.OnloginOperationCompleted
+            End If
+            Me.InvokeAsync("login", New Object() {username, password}, Me.loginOperationCompleted, userState)
+        End Sub
+        
+        Private Sub OnloginOperationCompleted(ByVal arg As Object)
+            If (Not (Me.loginCompletedEvent) Is Nothing) Then
+                Dim invokeArgs As System.Web.Services.Protocols.InvokeCompletedEventArgs = CType(arg,System.Web.Services.Protocols.InvokeCompletedEventArgs)
+                RaiseEvent loginCompleted(Me, New loginCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState))
+            End If
+        End Sub
+        
+        <System.Web.Services.Protocols.SoapHeaderAttribute("AssignmentRuleHeaderValue"),  _
+         System.Web.Services.Protocols.SoapHeaderAttribute("EmailHeaderValue"),  _
+         System.Web.Services.Protocols.SoapHeaderAttribute("SessionHeaderValue"),  _
+         System.Web.Services.Protocols.SoapDocumentMethodAttribute("", RequestNamespace:="urn:partner.soap.sforce.com", ResponseNamespace:="urn:partner.soap.sforce.com", Use:=System.Web.Services.Description.SoapBindingUse.Literal, ParameterStyle:=System.Web.Services.Protocols.SoapParameterStyle.Wrapped)>  _
+        Public Function create(<System.Xml.Serialization.XmlElementAttribute("sObjects")> ByVal sObjects() As sObject) As <System.Xml.Serialization.XmlElementAttribute("result")> SaveResult()
+            Dim results() As Object = Me.Invoke("create", New Object() {sObjects})
+            Return CType(results(0),SaveResult())
+        End Function
+        
+        Public Sub createAsync(ByVal sObjects() As sObject, ByVal userState As Object)
+            If (Me.createOperationCompleted Is Nothing) Then
+                Me.createOperationCompleted = AddressOf Me.OncreateOperationCompleted
+            End If
+            Me.InvokeAsync("create", New Object() {sObjects}, Me.createOperationCompleted, userState)
+        End Sub
+        
+        Private Sub OncreateOperationCompleted(ByVal arg As Object)
+            If (Not (Me.createCompletedEvent) Is Nothing) Then
+                Dim invokeArgs As System.Web.Services.Protocols.InvokeCompletedEventArgs = CType(arg,System.Web.Services.Protocols.InvokeCompletedEventArgs)
+                RaiseEvent createCompleted(Me, New createCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState))
+            End If
+        End Sub
+        
+        <System.Web.Services.Protocols.SoapHeaderAttribute("AssignmentRuleHeaderValue"),  _
+         System.Web.Services.Protocols.SoapHeaderAttribute("EmailHeaderValue"),  _
+         System.Web.Services.Protocols.SoapHeaderAttribute("SessionHeaderValue"),  _
+         System.Web.Services.Protocols.SoapDocumentMethodAttribute("", RequestNamespace:="urn:partner.soap.sforce.com", ResponseNamespace:="urn:partner.soap.sforce.com", Use:=System.Web.Services.Description.SoapBindingUse.Literal, ParameterStyle:=System.Web.Services.Protocols.SoapParameterStyle.Wrapped)>  _
+        Public Function upsert(ByVal externalIDFieldName As String, <System.Xml.Serialization.XmlElementAttribute("sObjects")> ByVal sObjects() As sObject) As <System.Xml.Serialization.XmlElementAttribute("result")> UpsertResult()
+            Dim results() As Object = Me.Invoke("upsert", New Object() {externalIDFieldName, sObjects})
+            Return CType(results(0),UpsertResult())
+        End Function
+        
+        Public Sub upsertAsync(ByVal externalIDFieldName As String, ByVal sObjects() As sObject, ByVal userState As Object)
+            If (Me.upsertOperationCompleted Is Nothing) Then
+                Me.upsertOperationCompleted = AddressOf Me.OnupsertOperationCompleted
+            End If
+            Me.InvokeAsync("upsert", New Object() {externalIDFieldName, sObjects}, Me.upsertOperationCompleted, userState)
+        End Sub
+        
+        Private Sub OnupsertOperationCompleted(ByVal arg As Object)
+            If (Not (Me.upsertCompletedEvent) Is Nothing) Then
+                Dim invokeArgs As System.Web.Services.Protocols.InvokeCompletedEventArgs = CType(arg,System.Web.Services.Protocols.InvokeCompletedEventArgs)
+                RaiseEvent upsertCompleted(Me, New upsertCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState))
+            End If
+        End Sub
+        
+        <System.Web.Services.Protocols.SoapHeaderAttribute("AssignmentRuleHeaderValue"),  _
+         System.Web.Services.Protocols.SoapHeaderAttribute("EmailHeaderValue"),  _
+         System.Web.Services.Protocols.SoapHeaderAttribute("SessionHeaderValue"),  _
+         System.Web.Services.Protocols.SoapDocumentMethodAttribute("", RequestNamespace:="urn:partner.soap.sforce.com", ResponseNamespace:="urn:partner.soap.sforce.com", Use:=System.Web.Services.Description.SoapBindingUse.Literal, ParameterStyle:=System.Web.Services.Protocols.SoapParameterStyle.Wrapped)>  _
+        Public Function update(<System.Xml.Serialization.XmlElementAttribute("sObjects")> ByVal sObjects() As sObject) As <System.Xml.Serialization.XmlElementAttribute("result")> SaveResult()
+            Dim results() As Object = Me.Invoke("update", New Object() {sObjects})
+            Return CType(results(0),SaveResult())
+        End Function
+        
+        Public Sub updateAsync(ByVal sObjects() As sObject, ByVal userState As Object)
+            If (Me.updateOperationCompleted Is Nothing) Then
+                Me.updateOperationCompleted = AddressOf Me.OnupdateOperationCompleted
+            End If
+            Me.InvokeAsync("update", New Object() {sObjects}, Me.updateOperationCompleted, userState)
+        End Sub
+        
+        Private Sub OnupdateOperationCompleted(ByVal arg As Object)
+            If (Not (Me.updateCompletedEvent) Is Nothing) Then
+                Dim invokeArgs As System.Web.Services.Protocols.InvokeCompletedEventArgs = CType(arg,System.Web.Services.Protocols.InvokeCompletedEventArgs)
+                RaiseEvent updateCompleted(Me, New updateCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState))
+            End If
+        End Sub
+        
+        <System.Web.Services.Protocols.SoapHeaderAttribute("SessionHeaderValue"),  _
+         System.Web.Services.Protocols.SoapDocumentMethodAttribute("", RequestNamespace:="urn:partner.soap.sforce.com", ResponseNamespace:="urn:partner.soap.sforce.com", Use:=System.Web.Services.Description.SoapBindingUse.Literal, ParameterStyle:=System.Web.Services.Protocols.SoapParameterStyle.Wrapped)>  _
+        Public Function retrieve(ByVal fieldList As String, ByVal sObjectType As String, <System.Xml.Serialization.XmlElementAttribute("ids")> ByVal ids() As String) As <System.Xml.Serialization.XmlElementAttribute("result", IsNullable:=true)> sObject()
+            Dim results() As Object = Me.Invoke("retrieve", New Object() {fieldList, sObjectType, ids})
+            Return CType(results(0),sObject())
+        End Function
+        
+        Public Sub retrieveAsync(ByVal fieldList As String, ByVal sObjectType As String, ByVal ids() As String, ByVal userState As Object)
+            If (Me.retrieveOperationCompleted Is Nothing) Then
+                Me.retrieveOperationCompleted = AddressOf Me.OnretrieveOperationCompleted
+            End If
+            Me.InvokeAsync("retrieve", New Object() {fieldList, sObjectType, ids}, Me.retrieveOperationCompleted, userState)
+        End Sub
+        
+        Private Sub OnretrieveOperationCompleted(ByVal arg As Object)
+            If (Not (Me.retrieveCompletedEvent) Is Nothing) Then
+                Dim invokeArgs As System.Web.Services.Protocols.InvokeCompletedEventArgs = CType(arg,System.Web.Services.Protocols.InvokeCompletedEventArgs)
+                RaiseEvent retrieveCompleted(Me, New retrieveCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState))
+            End If
+        End Sub
+        
+        <System.Web.Services.Protocols.SoapHeaderAttribute("SessionHeaderValue"),  _
+         System.Web.Services.Protocols.SoapDocumentMethodAttribute("", RequestNamespace:="urn:partner.soap.sforce.com", ResponseNamespace:="urn:partner.soap.sforce.com", Use:=System.Web.Services.Description.SoapBindingUse.Literal, ParameterStyle:=System.Web.Services.Protocols.SoapParameterStyle.Wrapped)>  _
+        Public Function query(ByVal queryString As String) As <System.Xml.Serialization.XmlElementAttribute("result")> QueryResult
+            Dim results() As Object = Me.Invoke("query", New Object() {queryString})
+            Return CType(results(0),QueryResult)
+        End Function
+        
+        Public Sub queryAsync(ByVal queryString As String, ByVal userState As Object)
+            If (Me.queryOperationCompleted Is Nothing) Then
+                Me.queryOperationCompleted = AddressOf Me.OnqueryOperationCompleted
+            End If
+            Me.InvokeAsync("query", New Object() {queryString}, Me.queryOperationCompleted, userState)
+        End Sub
+        
+        Private Sub OnqueryOperationCompleted(ByVal arg As Object)
+            If (Not (Me.queryCompletedEvent) Is Nothing) Then
+                Dim invokeArgs As System.Web.Services.Protocols.InvokeCompletedEventArgs = CType(arg,System.Web.Services.Protocols.InvokeCompletedEventArgs)
+                RaiseEvent queryCompleted(Me, New queryCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState))
+            End If
+        End Sub
+        
+        <System.Web.Services.Protocols.SoapHeaderAttribute("EmailHeaderValue"),  _
+         System.Web.Services.Protocols.SoapHeaderAttribute("SessionHeaderValue"),  _
+         System.Web.Services.Protocols.SoapDocumentMethodAttribute("", RequestNamespace:="urn:partner.soap.sforce.com", ResponseNamespace:="urn:partner.soap.sforce.com", Use:=System.Web.Services.Description.SoapBindingUse.Literal, ParameterStyle:=System.Web.Services.Protocols.SoapParameterStyle.Wrapped)>  _
+        Public Function convertLead(<System.Xml.Serialization.XmlElementAttribute("leadConverts")> ByVal leadConverts() As LeadConvert) As <System.Xml.Serialization.XmlElementAttribute("result")> LeadConvertResult()
+            Dim results() As Object = Me.Invoke("convertLead", New Object() {leadConverts})
+            Return CType(results(0),LeadConvertResult())
+        End Function
+        
+        Public Sub convertLeadAsync(ByVal leadConverts() As LeadConvert, ByVal userState As Object)
+            If (Me.convertLeadOperationCompleted Is Nothing) Then
+                Me.convertLeadOperationCompleted = AddressOf Me.OnconvertLeadOperationCompleted
+            End If
+            Me.InvokeAsync("convertLead", New Object() {leadConverts}, Me.convertLeadOperationCompleted, userState)
+        End Sub
+        
+        Private Sub OnconvertLeadOperationCompleted(ByVal arg As Object)
+            If (Not (Me.convertLeadCompletedEvent) Is Nothing) Then
+                Dim invokeArgs As System.Web.Services.Protocols.InvokeCompletedEventArgs = CType(arg,System.Web.Services.Protocols.InvokeCompletedEventArgs)
+                RaiseEvent convertLeadCompleted(Me, New convertLeadCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState))
+            End If
+        End Sub
+        
+        <System.Web.Services.Protocols.SoapHeaderAttribute("SessionHeaderValue"),  _
+         System.Web.Services.Protocols.SoapDocumentMethodAttribute("", RequestNamespace:="urn:partner.soap.sforce.com", ResponseNamespace:="urn:partner.soap.sforce.com", Use:=System.Web.Services.Description.SoapBindingUse.Literal, ParameterStyle:=System.Web.Services.Protocols.SoapParameterStyle.Wrapped)>  _
+        Public Function describeGlobal() As <System.Xml.Serialization.XmlElementAttribute("result")> DescribeGlobalResult
+            Dim results() As Object = Me.Invoke("describeGlobal", New Object() {})
+            Return CType(results(0),DescribeGlobalResult)
+        End Function
+        
+        <System.Web.Services.Protocols.SoapHeaderAttribute("SessionHeaderValue"),  _
+         System.Web.Services.Protocols.SoapDocumentMethodAttribute("", RequestNamespace:="urn:partner.soap.sforce.com", ResponseNamespace:="urn:partner.soap.sforce.com", Use:=System.Web.Services.Description.SoapBindingUse.Literal, ParameterStyle:=System.Web.Services.Protocols.SoapParameterStyle.Wrapped)>  _
+        Public Function describeSObject(ByVal sObjectType As String) As <System.Xml.Serialization.XmlElementAttribute("result")> DescribeSObjectResult
+            Dim results() As Object = Me.Invoke("describeSObject", New Object() {sObjectType})
+            Return CType(results(0),DescribeSObjectResult)
+        End Function
+    End Class
+    
     ''' <summary>
     ''' AnonymousType together with XmlRoot makes this a top-level element in the partner namespace.
     ''' As a SoapHeader subclass it is written into the SOAP header, not the message body.
@@ -1626,6 +1867,776 @@ Namespace SalesForce
             Set
                 Me.successField = value
             End Set
+        End Property
+    End Class
+    
+    <System.CodeDom.Compiler.GeneratedCodeAttribute("System.Xml", "4.0.30319.1"),  _
+     System.Xml.Serialization.XmlTypeAttribute(AnonymousType:=true, [Namespace]:="urn:partner.soap.sforce.com"),  _
+     System.Xml.Serialization.XmlRootAttribute([Namespace]:="urn:partner.soap.sforce.com", IsNullable:=false),  _
+     System.Serializable(),  _
+     System.Diagnostics.DebuggerStepThroughAttribute(),  _
+     System.ComponentModel.DesignerCategoryAttribute("code")>  _
+    Public Class SessionHeader
+        Inherits System.Web.Services.Protocols.SoapHeader
+        
+        Private sessionIdField As String
+        
+        Public Property sessionId() As String
+            Get
+                Return Me.sessionIdField
+            End Get
+            Set
+                Me.sessionIdField = value
+            End Set
+        End Property
+    End Class
+    
+    ''' <summary>
+    ''' Both members are nillable: one left as Nothing is still written into the header, as a
+    ''' nil element.
+    ''' </summary>
+    <System.CodeDom.Compiler.GeneratedCodeAttribute("System.Xml", "4.0.30319.1"),  _
+     System.Xml.Serialization.XmlTypeAttribute(AnonymousType:=true, [Namespace]:="urn:partner.soap.sforce.com"),  _
+     System.Xml.Serialization.XmlRootAttribute([Namespace]:="urn:partner.soap.sforce.com", IsNullable:=false),  _
+     System.Serializable(),  _
+     System.Diagnostics.DebuggerStepThroughAttribute(),  _
+     System.ComponentModel.DesignerCategoryAttribute("code")>  _
+    Public Class AssignmentRuleHeader
+        Inherits System.Web.Services.Protocols.SoapHeader
+        
+        Private assignmentRuleIdField As String
+        
+        Private useDefaultRuleField As System.Nullable(Of Boolean)
+        
+        <System.Xml.Serialization.XmlElementAttribute(IsNullable:=true)>  _
+        Public Property assignmentRuleId() As String
+            Get
+                Return Me.assignmentRuleIdField
+            End Get
+            Set
+                Me.assignmentRuleIdField = value
+            End Set
+        End Property
+        
+        <System.Xml.Serialization.XmlElementAttribute(IsNullable:=true)>  _
+        Public Property useDefaultRule() As System.Nullable(Of Boolean)
+            Get
+                Return Me.useDefaultRuleField
+            End Get
+            Set
+                Me.useDefaultRuleField = value
+            End Set
+        End Property
+    End Class
+    
+    <System.CodeDom.Compiler.GeneratedCodeAttribute("System.Xml", "4.0.30319.1"),  _
+     System.Xml.Serialization.XmlTypeAttribute(AnonymousType:=true, [Namespace]:="urn:partner.soap.sforce.com"),  _
+     System.Xml.Serialization.XmlRootAttribute([Namespace]:="urn:partner.soap.sforce.com", IsNullable:=false),  _
+     System.Serializable(),  _
+     System.Diagnostics.DebuggerStepThroughAttribute(),  _
+     System.ComponentModel.DesignerCategoryAttribute("code")>  _
+    Public Class EmailHeader
+        Inherits System.Web.Services.Protocols.SoapHeader
+        
+        Private triggerUserEmailField As Boolean
+        
+        Public Property triggerUserEmail() As Boolean
+            Get
+                Return Me.triggerUserEmailField
+            End Get
+            Set
+                Me.triggerUserEmailField = value
+            End Set
+        End Property
+    End Class
+    
+    <System.CodeDom.Compiler.GeneratedCodeAttribute("System.Xml", "4.0.30319.1"),  _
+     System.Xml.Serialization.XmlTypeAttribute([Namespace]:="urn:partner.soap.sforce.com"),  _
+     System.Serializable(),  _
+     System.Diagnostics.DebuggerStepThroughAttribute(),  _
+     System.ComponentModel.DesignerCategoryAttribute("code")>  _
+    Public Class LoginResult
+        
+        Private passwordExpiredField As Boolean
+        
+        Private serverUrlField As String
+        
+        Private sessionIdField As String
+        
+        Private userIdField As String
+        
+        Public Property passwordExpired() As Boolean
+            Get
+                Return Me.passwordExpiredField
+            End Get
+            Set
+                Me.passwordExpiredField = value
+            End Set
+        End Property
+        
+        <System.Xml.Serialization.XmlElementAttribute(IsNullable:=true)>  _
+        Public Property serverUrl() As String
+            Get
+                Return Me.serverUrlField
+            End Get
+            Set
+                Me.serverUrlField = value
+            End Set
+        End Property
+        
+        <System.Xml.Serialization.XmlElementAttribute(IsNullable:=true)>  _
+        Public Property sessionId() As String
+            Get
+                Return Me.sessionIdField
+            End Get
+            Set
+                Me.sessionIdField = value
+            End Set
+        End Property
+        
+        <System.Xml.Serialization.XmlElementAttribute(IsNullable:=true)>  _
+        Public Property userId() As String
+            Get
+                Return Me.userIdField
+            End Get
+            Set
+                Me.userIdField = value
+            End Set
+        End Property
+    End Class
+    
+    ''' <summary>
+    ''' Only the members read here are declared. Any other element in the response is skipped
+    ''' on read, in this class and in the describe classes below.
+    ''' </summary>
+    <System.CodeDom.Compiler.GeneratedCodeAttribute("System.Xml", "4.0.30319.1"),  _
+     System.Xml.Serialization.XmlTypeAttribute([Namespace]:="urn:partner.soap.sforce.com"),  _
+     System.Serializable(),  _
+     System.Diagnostics.DebuggerStepThroughAttribute(),  _
+     System.ComponentModel.DesignerCategoryAttribute("code")>  _
+    Public Class DescribeGlobalResult
+        
+        Private sobjectsField() As DescribeGlobalSObjectResult
+        
+        <System.Xml.Serialization.XmlElementAttribute("sobjects")>  _
+        Public Property sobjects() As DescribeGlobalSObjectResult()
+            Get
+                Return Me.sobjectsField
+            End Get
+            Set
+                Me.sobjectsField = value
+            End Set
+        End Property
+    End Class
+    
+    <System.CodeDom.Compiler.GeneratedCodeAttribute("System.Xml", "4.0.30319.1"),  _
+     System.Xml.Serialization.XmlTypeAttribute([Namespace]:="urn:partner.soap.sforce.com"),  _
+     System.Serializable(),  _
+     System.Diagnostics.DebuggerStepThroughAttribute(),  _
+     System.ComponentModel.DesignerCategoryAttribute("code")>  _
+    Public Class DescribeGlobalSObjectResult
+        
+        Private createableField As Boolean
+        
+        Private labelField As String
+        
+        Private nameField As String
+        
+        Private retrieveableField As Boolean
+        
+        Private searchableField As Boolean
+        
+        Private updateableField As Boolean
+        
+        Public Property createable() As Boolean
+            Get
+                Return Me.createableField
+            End Get
+            Set
+                Me.createableField = value
+            End Set
+        End Property
+        
+        Public Property label() As String
+            Get
+                Return Me.labelField
+            End Get
+            Set
+                Me.labelField = value
+            End Set
+        End Property
+        
+        Public Property name() As String
+            Get
+                Return Me.nameField
+            End Get
+            Set
+                Me.nameField = value
+            End Set
+        End Property
+        
+        Public Property retrieveable() As Boolean
+            Get
+                Return Me.retrieveableField
+            End Get
+            Set
+                Me.retrieveableField = value
+            End Set
+        End Property
+        
+        Public Property searchable() As Boolean
+            Get
+                Return Me.searchableField
+            End Get
+            Set
+                Me.searchableField = value
+            End Set
+        End Property
+        
+        Public Property updateable() As Boolean
+            Get
+                Return Me.updateableField
+            End Get
+            Set
+                Me.updateableField = value
+            End Set
+        End Property
+    End Class
+    
+    <System.CodeDom.Compiler.GeneratedCodeAttribute("System.Xml", "4.0.30319.1"),  _
+     System.Xml.Serialization.XmlTypeAttribute([Namespace]:="urn:partner.soap.sforce.com"),  _
+     System.Serializable(),  _
+     System.Diagnostics.DebuggerStepThroughAttribute(),  _
+     System.ComponentModel.DesignerCategoryAttribute("code")>  _
+    Public Class DescribeSObjectResult
+        
+        Private fieldsField() As Field
+        
+        Private nameField As String
+        
+        Private retrieveableField As Boolean
+        
+        <System.Xml.Serialization.XmlElementAttribute("fields", IsNullable:=true)>  _
+        Public Property fields() As Field()
+            Get
+                Return Me.fieldsField
+            End Get
+            Set
+                Me.fieldsField = value
+            End Set
+        End Property
+        
+        Public Property name() As String
+            Get
+                Return Me.nameField
+            End Get
+            Set
+                Me.nameField = value
+            End Set
+        End Property
+        
+        Public Property retrieveable() As Boolean
+            Get
+                Return Me.retrieveableField
+            End Get
+            Set
+                Me.retrieveableField = value
+            End Set
+        End Property
+    End Class
+    
+    <System.CodeDom.Compiler.GeneratedCodeAttribute("System.Xml", "4.0.30319.1"),  _
+     System.Xml.Serialization.XmlTypeAttribute([Namespace]:="urn:partner.soap.sforce.com"),  _
+     System.Serializable(),  _
+     System.Diagnostics.DebuggerStepThroughAttribute(),  _
+     System.ComponentModel.DesignerCategoryAttribute("code")>  _
+    Public Class Field
+        
+        Private createableField As Boolean
+        
+        Private filterableField As Boolean
+        
+        Private labelField As String
+        
+        Private nameField As String
+        
+        Private typeField As fieldType
+        
+        Private updateableField As Boolean
+        
+        Public Property createable() As Boolean
+            Get
+                Return Me.createableField
+            End Get
+            Set
+                Me.createableField = value
+            End Set
+        End Property
+        
+        Public Property filterable() As Boolean
+            Get
+                Return Me.filterableField
+            End Get
+            Set
+                Me.filterableField = value
+            End Set
+        End Property
+        
+        Public Property label() As String
+            Get
+                Return Me.labelField
+            End Get
+            Set
+                Me.labelField = value
+            End Set
+        End Property
+        
+        Public Property name() As String
+            Get
+                Return Me.nameField
+            End Get
+            Set
+                Me.nameField = value
+            End Set
+        End Property
+        
+        Public Property type() As fieldType
+            Get
+                Return Me.typeField
+            End Get
+            Set
+                Me.typeField = value
+            End Set
+        End Property
+        
+        Public Property updateable() As Boolean
+            Get
+                Return Me.updateableField
+            End Get
+            Set
+                Me.updateableField = value
+            End Set
+        End Property
+    End Class
+    
+    ''' <summary>
+    ''' The bracketed members are Visual Basic keywords; their XML names are written without
+    ''' brackets. A type name the server sends that is not listed here makes the read throw.
+    ''' </summary>
+    <System.CodeDom.Compiler.GeneratedCodeAttribute("System.Xml", "4.0.30319.1"),  _
+     System.Serializable(),  _
+     System.Xml.Serialization.XmlTypeAttribute([Namespace]:="urn:partner.soap.sforce.com")>  _
+    Public Enum fieldType
+        
+        [string]
+        
+        picklist
+        
+        multipicklist
+        
+        combobox
+        
+        reference
+        
+        base64
+        
+        [boolean]
+        
+        currency
+        
+        textarea
+        
+        int
+        
+        [double]
+        
+        percent
+        
+        phone
+        
+        id
+        
+        [date]
+        
+        datetime
+        
+        time
+        
+        url
+        
+        email
+        
+        encryptedstring
+        
+        anyType
+    End Enum
+    
+    <System.CodeDom.Compiler.GeneratedCodeAttribute("System.Xml", "4.0.30319.1"),  _
+     System.Serializable(),  _
+     System.Xml.Serialization.XmlTypeAttribute([Namespace]:="urn:partner.soap.sforce.com")>  _
+    Public Enum EmailPriority
+        
+        Highest
+        
+        High
+        
+        Normal
+        
+        Low
+        
+        Lowest
+    End Enum
+    
+    <System.CodeDom.Compiler.GeneratedCodeAttribute("System.Xml", "4.0.30319.1"),  _
+     System.Serializable(),  _
+     System.Xml.Serialization.XmlTypeAttribute([Namespace]:="urn:partner.soap.sforce.com")>  _
+    Public Enum layoutComponentType
+        
+        Field
+        
+        Separator
+        
+        SControl
+        
+        EmptySpace
+    End Enum
+    
+    ''' <summary>
+    ''' The codes a server may put in an Error or SendEmailError. This is not the full list: a
+    ''' code missing here makes the whole response fail to read, so add any new one the server
+    ''' sends.
+    ''' </summary>
+    <System.CodeDom.Compiler.GeneratedCodeAttribute("System.Xml", "4.0.30319.1"),  _
+     System.Serializable(),  _
+     System.Xml.Serialization.XmlTypeAttribute([Namespace]:="urn:partner.soap.sforce.com")>  _
+    Public Enum StatusCode
+        
+        ALL_OR_NONE_OPERATION_ROLLED_BACK
+        
+        ALREADY_IN_PROCESS
+        
+        ASSIGNEE_TYPE_REQUIRED
+        
+        CANNOT_CASCADE_PRODUCT_ACTIVE
+        
+        CANNOT_DISABLE_LAST_ADMIN
+        
+        CANNOT_INSERT_UPDATE_ACTIVATE_ENTITY
+        
+        CANNOT_MODIFY_MANAGED_OBJECT
+        
+        CANNOT_REPARENT_RECORD
+        
+        CANNOT_UPDATE_CONVERTED_LEAD
+        
+        CIRCULAR_DEPENDENCY
+        
+        DELETE_FAILED
+        
+        DEPENDENCY_EXISTS
+        
+        DUPLICATE_COMM_NICKNAME
+        
+        DUPLICATE_EXTERNAL_ID
+        
+        DUPLICATE_USERNAME
+        
+        DUPLICATE_VALUE
+        
+        EMAIL_NOT_PROCESSED_DUE_TO_PRIOR_ERROR
+        
+        ENTITY_FAILED_IFLASTMODIFIED_ON_UPDATE
+        
+        ENTITY_IS_ARCHIVED
+        
+        ENTITY_IS_DELETED
+        
+        ENTITY_IS_LOCKED
+        
+        ERROR_IN_MAILER
+        
+        FIELD_CUSTOM_VALIDATION_EXCEPTION
+        
+        FIELD_FILTER_VALIDATION_EXCEPTION
+        
+        FIELD_INTEGRITY_EXCEPTION
+        
+        INACTIVE_OWNER_OR_USER
+        
+        INSUFFICIENT_ACCESS_ON_CROSS_REFERENCE_ENTITY
+        
+        INSUFFICIENT_ACCESS_OR_READONLY
+        
+        INVALID_ASSIGNEE_TYPE
+        
+        INVALID_ASSIGNMENT_RULE
+        
+        INVALID_BATCH_OPERATION
+        
+        INVALID_CROSS_REFERENCE_KEY
+        
+        INVALID_CROSS_REFERENCE_TYPE_FOR_FIELD
+        
+        INVALID_CURRENCY_ISO
+        
+        INVALID_EMAIL_ADDRESS
+        
+        INVALID_EMPTY_KEY_OWNER
+        
+        INVALID_FIELD
+        
+        INVALID_FIELD_FOR_INSERT_UPDATE
+        
+        INVALID_FIELD_WHEN_USING_TEMPLATE
+        
+        INVALID_ID_FIELD
+        
+        INVALID_OPERATION
+        
+        INVALID_OR_NULL_FOR_RESTRICTED_PICKLIST
+        
+        INVALID_SAVE_AS_ACTIVITY_FLAG
+        
+        INVALID_SESSION_ID
+        
+        INVALID_STATUS
+        
+        INVALID_TYPE
+        
+        INVALID_TYPE_FOR_OPERATION
+        
+        INVALID_TYPE_ON_FIELD_IN_RECORD
+        
+        LICENSE_LIMIT_EXCEEDED
+        
+        LIMIT_EXCEEDED
+        
+        MALFORMED_ID
+        
+        MAXIMUM_SIZE_OF_ATTACHMENT
+        
+        MAXIMUM_SIZE_OF_DOCUMENT
+        
+        MAX_TASK_DESCRIPTION_EXCEEEDED
+        
+        MERGE_FAILED
+        
+        MISSING_ARGUMENT
+        
+        MIXED_DML_OPERATION
+        
+        NO_APPLICABLE_PROCESS
+        
+        NO_MASS_MAIL_PERMISSION
+        
+        NUMBER_OUTSIDE_VALID_RANGE
+        
+        OP_WITH_INVALID_USER_TYPE_EXCEPTION
+        
+        PRIVATE_CONTACT_ON_ASSET
+        
+        REQUEST_RUNNING_TOO_LONG
+        
+        REQUIRED_FIELD_MISSING
+        
+        SELF_REFERENCE_FROM_TRIGGER
+        
+        SHARE_NEEDED_FOR_CHILD_OWNER
+        
+        SINGLE_EMAIL_LIMIT_EXCEEDED
+        
+        STANDARD_PRICE_NOT_DEFINED
+        
+        STORAGE_LIMIT_EXCEEDED
+        
+        STRING_TOO_LONG
+        
+        TEMPLATE_NOT_ACTIVE
+        
+        TEXT_DATA_OUTSIDE_SUPPORTED_CHARSET
+        
+        TOO_MANY_ENUM_VALUE
+        
+        TRANSFER_REQUIRES_READ
+        
+        UNABLE_TO_LOCK_ROW
+        
+        UNAVAILABLE_RECORDTYPE_EXCEPTION
+        
+        UNDELETE_FAILED
+        
+        UNKNOWN_EXCEPTION
+        
+        UNSPECIFIED_EMAIL_ADDRESS
+        
+        UNVERIFIED_SENDER_ADDRESS
+    End Enum
+    
+    <System.CodeDom.Compiler.GeneratedCodeAttribute("System.Web.Services", "4.0.30319.1")>  _
+    Public Delegate Sub loginCompletedEventHandler(ByVal sender As Object, ByVal e As loginCompletedEventArgs)
+    
+    <System.CodeDom.Compiler.GeneratedCodeAttribute("System.Web.Services", "4.0.30319.1"),  _
+     System.Diagnostics.DebuggerStepThroughAttribute(),  _
+     System.ComponentModel.DesignerCategoryAttribute("code")>  _
+    Public Class loginCompletedEventArgs
+        Inherits System.ComponentModel.AsyncCompletedEventArgs
+        
+        Private results() As Object
+        
+        Friend Sub New(ByVal results() As Object, ByVal exception As System.Exception, ByVal cancelled As Boolean, ByVal userState As Object)
+            MyBase.New(exception, cancelled, userState)
+            Me.results = results
+        End Sub
+        
+        Public ReadOnly Property Result() As LoginResult
+            Get
+                Me.RaiseExceptionIfNecessary
+                Return CType(Me.results(0),LoginResult)
+            End Get
+        End Property
+    End Class
+    
+    <System.CodeDom.Compiler.GeneratedCodeAttribute("System.Web.Services", "4.0.30319.1")>  _
+    Public Delegate Sub createCompletedEventHandler(ByVal sender As Object, ByVal e As createCompletedEventArgs)
+    
+    <System.CodeDom.Compiler.GeneratedCodeAttribute("System.Web.Services", "4.0.30319.1"),  _
+     System.Diagnostics.DebuggerStepThroughAttribute(),  _
+     System.ComponentModel.DesignerCategoryAttribute("code")>  _
+    Public Class createCompletedEventArgs
+        Inherits System.ComponentModel.AsyncCompletedEventArgs
+        
+        Private results() As Object
+        
+        Friend Sub New(ByVal results() As Object, ByVal exception As System.Exception, ByVal cancelled As Boolean, ByVal userState As Object)
+            MyBase.New(exception, cancelled, userState)
+            Me.results = results
+        End Sub
+        
+        Public ReadOnly Property Result() As SaveResult()
+            Get
+                Me.RaiseExceptionIfNecessary
+                Return CType(Me.results(0),SaveResult())
+            End Get
+        End Property
+    End Class
+    
+    <System.CodeDom.Compiler.GeneratedCodeAttribute("System.Web.Services", "4.0.30319.1")>  _
+    Public Delegate Sub upsertCompletedEventHandler(ByVal sender As Object, ByVal e As upsertCompletedEventArgs)
+    
+    <System.CodeDom.Compiler.GeneratedCodeAttribute("System.Web.Services", "4.0.30319.1"),  _
+     System.Diagnostics.DebuggerStepThroughAttribute(),  _
+     System.ComponentModel.DesignerCategoryAttribute("code")>  _
+    Public Class upsertCompletedEventArgs
+        Inherits System.ComponentModel.AsyncCompletedEventArgs
+        
+        Private results() As Object
+        
+        Friend Sub New(ByVal results() As Object, ByVal exception As System.Exception, ByVal cancelled As Boolean, ByVal userState As Object)
+            MyBase.New(exception, cancelled, userState)
+            Me.results = results
+        End Sub
+        
+        Public ReadOnly Property Result() As UpsertResult()
+            Get
+                Me.RaiseExceptionIfNecessary
+                Return CType(Me.results(0),UpsertResult())
+            End Get
+        End Property
+    End Class
+    
+    <System.CodeDom.Compiler.GeneratedCodeAttribute("System.Web.Services", "4.0.30319.1")>  _
+    Public Delegate Sub updateCompletedEventHandler(ByVal sender As Object, ByVal e As updateCompletedEventArgs)
+    
+    <System.CodeDom.Compiler.GeneratedCodeAttribute("System.Web.Services", "4.0.30319.1"),  _
+     System.Diagnostics.DebuggerStepThroughAttribute(),  _
+     System.ComponentModel.DesignerCategoryAttribute("code")>  _
+    Public Class updateCompletedEventArgs
+        Inherits System.ComponentModel.AsyncCompletedEventArgs
+        
+        Private results() As Object
+        
+        Friend Sub New(ByVal results() As Object, ByVal exception As System.Exception, ByVal cancelled As Boolean, ByVal userState As Object)
+            MyBase.New(exception, cancelled, userState)
+            Me.results = results
+        End Sub
+        
+        Public ReadOnly Property Result() As SaveResult()
+            Get
+                Me.RaiseExceptionIfNecessary
+                Return CType(Me.results(0),SaveResult())
+            End Get
+        End Property
+    End Class
+    
+    <System.CodeDom.Compiler.GeneratedCodeAttribute("System.Web.Services", "4.0.30319.1")>  _
+    Public Delegate Sub retrieveCompletedEventHandler(ByVal sender As Object, ByVal e As retrieveCompletedEventArgs)
+    
+    <System.CodeDom.Compiler.GeneratedCodeAttribute("System.Web.Services", "4.0.30319.1"),  _
+     System.Diagnostics.DebuggerStepThroughAttribute(),  _
+     System.ComponentModel.DesignerCategoryAttribute("code")>  _
+    Public Class retrieveCompletedEventArgs
+        Inherits System.ComponentModel.AsyncCompletedEventArgs
+        
+        Private results() As Object
+        
+        Friend Sub New(ByVal results() As Object, ByVal exception As System.Exception, ByVal cancelled As Boolean, ByVal userState As Object)
+            MyBase.New(exception, cancelled, userState)
+            Me.results = results
+        End Sub
+        
+        Public ReadOnly Property Result() As sObject()
+            Get
+                Me.RaiseExceptionIfNecessary
+                Return CType(Me.results(0),sObject())
+            End Get
+        End Property
+    End Class
+    
+    <System.CodeDom.Compiler.GeneratedCodeAttribute("System.Web.Services", "4.0.30319.1")>  _
+    Public Delegate Sub queryCompletedEventHandler(ByVal sender As Object, ByVal e As queryCompletedEventArgs)
+    
+    <System.CodeDom.Compiler.GeneratedCodeAttribute("System.Web.Services", "4.0.30319.1"),  _
+     System.Diagnostics.DebuggerStepThroughAttribute(),  _
+     System.ComponentModel.DesignerCategoryAttribute("code")>  _
+    Public Class queryCompletedEventArgs
+        Inherits System.ComponentModel.AsyncCompletedEventArgs
+        
+        Private results() As Object
+        
+        Friend Sub New(ByVal results() As Object, ByVal exception As System.Exception, ByVal cancelled As Boolean, ByVal userState As Object)
+            MyBase.New(exception, cancelled, userState)
+            Me.results = results
+        End Sub
+        
+        Public ReadOnly Property Result() As QueryResult
+            Get
+                Me.RaiseExceptionIfNecessary
+                Return CType(Me.results(0),QueryResult)
+            End Get
+        End Property
+    End Class
+    
+    <System.CodeDom.Compiler.GeneratedCodeAttribute("System.Web.Services", "4.0.30319.1")>  _
+    Public Delegate Sub convertLeadCompletedEventHandler(ByVal sender As Object, ByVal e As convertLeadCompletedEventArgs)
+    
+    <System.CodeDom.Compiler.GeneratedCodeAttribute("System.Web.Services", "4.0.30319.1"),  _
+     System.Diagnostics.DebuggerStepThroughAttribute(),  _
+     System.ComponentModel.DesignerCategoryAttribute("code")>  _
+    Public Class convertLeadCompletedEventArgs
+        Inherits System.ComponentModel.AsyncCompletedEventArgs
+        
+        Private results() As Object
+        
+        Friend Sub New(ByVal results() As Object, ByVal exception As System.Exception, ByVal cancelled As Boolean, ByVal userState As Object)
+            MyBase.New(exception, cancelled, userState)
+            Me.results = results
+        End Sub
+        
+        Public ReadOnly Property Result() As LeadConvertResult()
+            Get
+                Me.RaiseExceptionIfNecessary
+                Return CType(Me.results(0),LeadConvertResult())
+            End Get
         End Property
     End Class
 End Namespace
