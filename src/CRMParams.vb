@@ -42,7 +42,7 @@ Imports System.IO
 
     End Sub
 
-    Default Public Property prop(ByVal Name As String) As String
+    Default Public Property Item(ByVal Name As String) As String
         Get
             Name = Name.ToLower
             If properties.ContainsKey(Name) Then
