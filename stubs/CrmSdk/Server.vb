@@ -87,8 +87,11 @@ Friend NotInheritable Class CrmServer
         Return Fault(ex.Message)
     End Function
 
+    ''' <summary>A server fault carries its description in the detail element, as the server's own do.</summary>
     Private Shared Function Fault(ByVal message As String) As SoapException
-        Return New SoapException("Server was unable to process request: " & message, SoapException.ServerFaultCode)
+        Dim detail As System.Xml.XmlNode = New System.Xml.XmlDocument().CreateElement("detail")
+        detail.InnerXml = "<error><description>" & System.Security.SecurityElement.Escape(message) & "</description></error>"
+        Return New SoapException("Server was unable to process request: " & message, SoapException.ServerFaultCode, "", detail)
     End Function
 
     Private Shared Function Entity(ByVal name As String) As EntityMetadata

@@ -1,0 +1,25 @@
+''' <summary>COMCRM's own rules, the same for every backend.</summary>
+Public Class COMCRMTests
+
+    <Fact> Public Sub Calls_BeforeInit_AreNotConnected()
+        Dim crm As New COMCRM
+        Assert.Equal("", crm.Retrieve(Session.Params("ID:1", "Type:lead")))
+        Assert.Equal("[1]NotConnected", crm.LastError)
+        Assert.Equal(COMCRM.CRMError.NotConnected, crm.LastErrorNumber)
+    End Sub
+
+    <Fact> Public Sub Calls_WithoutTheirParams_NameWhatIsExpected()
+        Dim s As New Session
+        s.Crm.Init(COMCRM.CRMType.Dynamics4OnPremise, Session.Params("URL:http://127.0.0.1", "Organization:TEST"))
+        Assert.Equal("CONNECTED", s.Answer("ASYNC"))
+        Assert.Equal("", s.Crm.Retrieve("Type:lead"))
+        Assert.StartsWith("[3]Expected: id,type - received - ", s.Crm.LastError)
+        Assert.Equal("", s.Crm.AssignChat("ID:1" & vbLf & "Type:lead"))
+        Assert.StartsWith("[3]Expected: subject,id", s.Crm.LastError)
+    End Sub
+
+    <Fact> Public Sub Version_IsMajorDotMinor()
+        Dim ver As Version = GetType(COMCRM).Assembly.GetName().Version
+        Assert.Equal(ver.Major & "." & ver.Minor, New COMCRM().Version)
+    End Sub
+End Class
