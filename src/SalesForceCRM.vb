@@ -126,11 +126,11 @@ Imports Microsoft.Win32
     End Function
 
     Public Overrides Function AssignWebVisit(ByVal VisitParams As CRMParams) As String
+        VisitParams.Rename("id", "whoid")
         For i = 0 To 1
             Try
                 Dim sfr As New SalesForce.sObject
                 sfr.type = "Task"
-                VisitParams.Rename("id", "whoid")
                 VisitParams("Status") = "Completed"
                 VisitParams("Type") = "Web Visit"
                 sfr.any = VisitParams.ToXML
@@ -603,10 +603,10 @@ Imports Microsoft.Win32
     End Function
 
     Public Overrides Function DescribeEntity(ByVal DescribeParamas As CRMParams) As String
+        Dim requestid As String = DescribeParamas.Remove("RequestID")
+        Dim type As String = DescribeParamas.Remove("Type")
         For i = 0 To 1
             Try
-                Dim requestid As String = DescribeParamas.Remove("RequestID")
-                Dim type As String = DescribeParamas.Remove("Type")
 
                 Dim dr As SalesForce.DescribeSObjectResult = sf.describeSObject(type)
 
