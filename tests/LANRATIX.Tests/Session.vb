@@ -3,11 +3,11 @@ Imports System.Collections.Concurrent
 <Assembly: CollectionBehavior(DisableTestParallelization:=True)>
 
 ''' <summary>
-''' One COMCRM as a caller holds it: calls that answer "ASYNC" are waited for on the Response
+''' One COMCRM as a COM caller makes and holds it: calls that answer "ASYNC" are waited for on the Response
 ''' event, as the form's MessRetr receives them.
 ''' </summary>
 Public Class Session
-    Public ReadOnly Crm As New COMCRM
+    Public ReadOnly Crm As COMCRM = CreateObject("LANRATIX.COMCRM")
     Private ReadOnly answers As New BlockingCollection(Of String)
 
     Public Sub New()
