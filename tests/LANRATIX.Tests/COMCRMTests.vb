@@ -22,4 +22,15 @@ Public Class COMCRMTests
         Dim ver As Version = GetType(COMCRM).Assembly.GetName().Version
         Assert.Equal(ver.Major & "." & ver.Minor, New COMCRM().Version)
     End Sub
+
+    ''' <summary>
+    ''' RegisterClass needs Marshal.GetTypeLibGuidForAssembly, which Mono does not implement, so
+    ''' only the removal runs here.
+    ''' </summary>
+    <Fact> Public Sub UnregisterClass_RemovesTheClassKey()
+        Dim name As String = "CLSID\" & GetType(COMCRM).GUID.ToString("B")
+        Microsoft.Win32.Registry.ClassesRoot.CreateSubKey(name & "\Control").Close()
+        COMCRM.UnregisterClass(GetType(COMCRM))
+        Assert.Null(Microsoft.Win32.Registry.ClassesRoot.OpenSubKey(name))
+    End Sub
 End Class
