@@ -169,7 +169,7 @@ Exit Sub
         If cboCRM.SelectedItem = "Dynamics" Then
             txtURL.Visible = True
             txtOrg.Visible = True
-            txtURL.Text = "http://192.168.10.135"
+            txtURL.Text = My.MySettings.Default.DynamicsURL
             txtOrg.Text = "TEST"
             txtUser.Text = ""
             txtPass.Text = ""

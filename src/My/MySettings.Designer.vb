@@ -36,5 +36,14 @@ Namespace My
                 Return CType(Me("LANRATIX_SalesForce_SforceService"),String)
             End Get
         End Property
+        
+        <Global.System.Configuration.ApplicationScopedSettingAttribute(),  _
+         Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.Configuration.DefaultSettingValueAttribute("http://192.168.10.135")>  _
+        Public ReadOnly Property DynamicsURL() As String
+            Get
+                Return CType(Me("DynamicsURL"),String)
+            End Get
+        End Property
     End Class
 End Namespace
