@@ -279,16 +279,16 @@ Public Class COMCRM
         End If
         ' Assigning a new object to the WithEvents field moves the AsyncResponse handler to it, so
         ' responses from a previous instance no longer reach HandleResponse.
+        ' Only a successful login resets the error number and marks the component connected. Both
+        ' are set before the call, because its asynchronous answer can arrive before it returns.
+        LastCRMError = CRMError.NoError
+        Connected = True
         loginResult = MyCRM.Login(CRMParams)
 
         If Not loginResult Then
             LastException = MyCRM.LastException
             LastCRMError = MyCRM.LastError
             Connected = False
-        Else
-            ' Only a successful login resets the error number and marks the component connected.
-            LastCRMError = CRMError.NoError
-            Connected = True
         End If
         Init = loginResult
     End Function

@@ -85,6 +85,8 @@ Public Class DynamicsTests
         Assert.NotEqual(id, New Guid(contact).ToString)
         Assert.Contains("lastname:" & last, s.Answer(s.Crm.Retrieve(Session.Params("Type:contact", "ID:" & contact))))
         Assert.Contains("statecode:Qualified", s.Answer(s.Crm.Retrieve(Session.Params("Type:lead", "ID:" & id))))
+        Assert.Equal("", s.Answer(s.Crm.ConvertLead("ID:" & Guid.NewGuid.ToString)))
+        Assert.StartsWith("[2]", s.Crm.LastError)
     End Sub
 
     <Fact> Public Sub AssignChat_AddsANote()

@@ -145,7 +145,7 @@ Public Class SalesforceTests
         Assert.Contains("Email|", s.Crm.DescribeEntity("Type:Contact"))
     End Sub
 
-    <Fact> Public Sub AssignWebVisit_ForDotNetCallers()
+    <Fact> Public Sub AssignWebVisit_ForDotNetCallers_AfterTheSessionEnded()
         Dim sf As New SalesForceCRM
         Dim answers As New System.Collections.Concurrent.BlockingCollection(Of String)
         AddHandler sf.AsyncResponse, Sub(resp As String, id As String) answers.Add(resp)
@@ -153,7 +153,12 @@ Public Class SalesforceTests
         Assert.True(sf.Login(New CRMParams(Login)))
         Assert.True(answers.TryTake(resp1, 30000) AndAlso resp1 = "CONNECTED")
         Dim lead As String = Create("Type:Lead", "LastName:" & Session.Unique("Web"), "Company:Acme")
+        Using web As New WebClient
+            web.DownloadString(ServerFixture.Url & "/endsessions")
+        End Using
         Dim task As String = sf.AssignWebVisit(New CRMParams(Session.Params("ID:" & lead, "Subject:Visit")))
+        Assert.True(s.Crm.Init(COMCRM.CRMType.SalesForce, Login))
+        Assert.Equal("CONNECTED", s.Answer("ASYNC"))
         Dim rec As CRMParams = Retrieve("Task", task)
         Assert.Equal("Web Visit", rec("Type"))
         Assert.Equal(lead, rec("WhoId"))

@@ -32,6 +32,9 @@ Public Class WindowTests
                             If shown IsNot form AndAlso shown.Visible Then
                                 caption = shown.Text
                                 shown.BeginInvoke(New MethodInvoker(AddressOf shown.Close))
+                                While shown.Visible
+                                    Threading.Thread.Sleep(20)
+                                End While
                                 Exit Sub
                             End If
                         Next
