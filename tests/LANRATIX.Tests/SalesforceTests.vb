@@ -1,5 +1,3 @@
-Imports System.Net
-
 ''' <summary>
 ''' The Salesforce jobs through COMCRM, against the stand-in server in stubs/CrmServer that the
 ''' fixture starts on the port the tests' app.config names.
@@ -139,9 +137,7 @@ Public Class SalesforceTests
     End Sub
 
     <Fact> Public Sub ExpiredSession_LogsInAgainAndRetries()
-        Using web As New WebClient
-            web.DownloadString(ServerFixture.Url & "/endsessions")
-        End Using
+        ServerFixture.EndSessions()
         Assert.Contains("Email|", s.Crm.DescribeEntity("Type:Contact"))
     End Sub
 
@@ -153,9 +149,7 @@ Public Class SalesforceTests
         Assert.True(sf.Login(New CRMParams(Login)))
         Assert.True(answers.TryTake(resp1, 30000) AndAlso resp1 = "CONNECTED")
         Dim lead As String = Create("Type:Lead", "LastName:" & Session.Unique("Web"), "Company:Acme")
-        Using web As New WebClient
-            web.DownloadString(ServerFixture.Url & "/endsessions")
-        End Using
+        ServerFixture.EndSessions()
         Dim task As String = sf.AssignWebVisit(New CRMParams(Session.Params("ID:" & lead, "Subject:Visit")))
         Assert.True(s.Crm.Init(COMCRM.CRMType.SalesForce, Login))
         Assert.Equal("CONNECTED", s.Answer("ASYNC"))

@@ -14,6 +14,13 @@ Public Class ServerFixture
         settings("LANRATIX_SalesForce_SforceService") = Url & "/services/Soap/u/20.0"
     End Sub
 
+    ''' <summary>Ends every live Salesforce session, as the stand-in's /endsessions does.</summary>
+    Public Shared Sub EndSessions()
+        Using web As New Net.WebClient
+            web.DownloadString(Url & "/endsessions")
+        End Using
+    End Sub
+
     Public Sub Dispose() Implements IDisposable.Dispose
         server.Stop()
     End Sub
