@@ -18,6 +18,18 @@ Public Class COMCRMTests
         Assert.StartsWith("[3]Expected: subject,id", s.Crm.LastError)
     End Sub
 
+    ''' <summary>
+    ''' An unhandled exception would end the test host, so the handler COMCRM registers on the
+    ''' AppDomain is handed one as the AppDomain would.
+    ''' </summary>
+    <Fact> Public Sub UnhandledExceptions_AreRaisedAsFatalError()
+        Dim crm As New COMCRM
+        Dim message As String = Nothing
+        AddHandler crm.FatalError, Sub(m As String) message = m
+        crm.FatalHandler(AppDomain.CurrentDomain, New UnhandledExceptionEventArgs(New InvalidOperationException("boom"), False))
+        Assert.Equal("boom", message)
+    End Sub
+
     <Fact> Public Sub Version_IsMajorDotMinor()
         Dim ver As Version = GetType(COMCRM).Assembly.GetName().Version
         Assert.Equal(ver.Major & "." & ver.Minor, New COMCRM().Version)
