@@ -15,6 +15,7 @@ Namespace Microsoft.Crm.SdkTypeProxy
         contact
         incident
         lead
+        systemuser
         task
     End Enum
 

@@ -1,5 +1,5 @@
 ' The Salesforce partner API part of the stand-in: schema, record store, operations and the
-' small SOQL subset the callers build.
+' small SOQL subset the callers build, answered in batches of 500 records.
 
 Imports System.Text
 Imports System.Text.RegularExpressions
@@ -11,6 +11,8 @@ Namespace CrmServer
         Private Const SObjectNs As String = "urn:sobject.partner.soap.sforce.com"
         Private Const OrgId As String = "00D000000000001"
         Private Const UserId As String = "005000000000001AAA"
+        ''' <summary>A query answers at most this many records at once, as the partner API's default batch.</summary>
+        Private Const BatchSize As Integer = 500
 
         ''' <summary>
         ''' One line an object: name|key prefix|fields. A field is Name:type (a member of the proxy's
@@ -410,7 +412,7 @@ Namespace CrmServer
             End If
             If i < t.Count Then Throw Malformed("unexpected token '" & t(i) & "'")
 
-            Dim sb As New StringBuilder("<result xsi:type=""QueryResult""><done>true</done><queryLocator xsi:nil=""true""/>")
+            Dim sb As New StringBuilder
             Dim size As Integer = 0
             For Each r As Rec In records
                 If r.Type <> o.Name Then Continue For
@@ -421,11 +423,13 @@ Namespace CrmServer
                     group = group AndAlso Holds(r, conds(k))
                 Next
                 If anyGroup OrElse group Then
-                    sb.Append(Row("records", r, sel, False))
+                    ' Only the first batch travels; size counts every match.
+                    If size < BatchSize Then sb.Append(Row("records", r, sel, False))
                     size += 1
                 End If
             Next
-            Return sb.Append("<size>" & size & "</size></result>").ToString()
+            Return "<result xsi:type=""QueryResult""><done>" & B(size <= BatchSize) & "</done>" & E("queryLocator", If(size <= BatchSize, Nothing, OrgId & "-" & BatchSize)) &
+                sb.Append("<size>" & size & "</size></result>").ToString()
         End Function
 
         Private Function Holds(ByVal r As Rec, ByVal cnd As Cond) As Boolean
