@@ -27,6 +27,7 @@ Public Class COMCRM
         Dim misc As RegistryKey = key.CreateSubKey("MiscStatus")
         ' The empty value name sets the key's default value.
         misc.SetValue("", "131201")
+        misc.Close()
 
         ' Add the TypeLib key.
         misc = key.CreateSubKey("TypeLib")
@@ -34,13 +35,16 @@ Public Class COMCRM
         ' the exported library.
         Dim aGuid As Guid = Marshal.GetTypeLibGuidForAssembly(t.Assembly)
         misc.SetValue("", aGuid.ToString("B"))
+        misc.Close()
 
         ' Add the Version key.
         misc = key.CreateSubKey("Version")
         Dim version As Version = t.Assembly.GetName().Version
-        Dim sVersion As String = version.ToString()
+        Dim sVersion As String = version.ToString(2)
         If (sVersion = "0.0") Then sVersion = "1.0"
         misc.SetValue("", sVersion)
+        misc.Close()
+        key.Close()
     End Sub
     '<summary>
     ' Unregisters the assembly as a component. Should be done for this component via
@@ -276,6 +280,12 @@ Public Class COMCRM
             CRMParams("sandbox") = "yes"
         ElseIf Type = CRMType.Dynamics4IF Or Type = CRMType.Dynamics4Online Or Type = CRMType.Dynamics4OnPremise Then
             MyCRM = New MSDynamicsCRM()
+        Else
+            ' Dynamics 2011 has no CRM class behind it, so no login is tried and no earlier one is kept.
+            MyCRM = Nothing
+            Connected = False
+            SetError(CRMError.InvalidParams, "Unsupported CRM type: " & Type.ToString)
+            Return False
         End If
         ' Assigning a new object to the WithEvents field moves the AsyncResponse handler to it, so
         ' responses from a previous instance no longer reach HandleResponse.
@@ -286,8 +296,7 @@ Public Class COMCRM
         loginResult = MyCRM.Login(CRMParams)
 
         If Not loginResult Then
-            LastException = MyCRM.LastException
-            LastCRMError = MyCRM.LastError
+            SetError(MyCRM.LastError, "", MyCRM.LastException)
             Connected = False
         End If
         Init = loginResult

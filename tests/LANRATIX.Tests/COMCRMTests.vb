@@ -18,6 +18,17 @@ Public Class COMCRMTests
         Assert.StartsWith("[3]Expected: subject,id", s.Crm.LastError)
     End Sub
 
+    <Fact> Public Sub Init_Dynamics2011_IsRefusedAndLeavesNoOldConnection()
+        Dim s As New Session
+        Dim params As String = Session.Params("URL:http://127.0.0.1", "Organization:TEST")
+        Assert.False(s.Crm.Init(COMCRM.CRMType.Dynamics2011, params))
+        Assert.StartsWith("[3]", s.Crm.LastError)
+        s.Crm.Init(COMCRM.CRMType.Dynamics4OnPremise, params)
+        Assert.Equal("CONNECTED", s.Answer("ASYNC"))
+        Assert.False(s.Crm.Init(COMCRM.CRMType.Dynamics2011Online, params))
+        Assert.False(s.Crm.IsConnected)
+    End Sub
+
     ''' <summary>
     ''' An unhandled exception would end the test host, so the handler COMCRM registers on the
     ''' AppDomain is handed one as the AppDomain would.
