@@ -21,7 +21,7 @@ Imports System.IO
                 If arg.Length > 0 Then
                     args = arg.Trim.Split(New Char() {":"}, 2)
                     If Not args Is Nothing AndAlso args.Length = 2 Then
-                        properties.Add(args(0).ToLower, args(1).Replace("%CRLF%", vbCrLf).Trim)
+                        properties(args(0).ToLower) = args(1).Replace("%CRLF%", vbCrLf).Trim
                     End If
                 End If
             Next arg
@@ -112,19 +112,21 @@ Imports System.IO
         Dim JoinWord As String = IIf(UseOr, "' OR ", "' AND ")
         While enumer.MoveNext
             [like] = enumer.Key.ToString.EndsWith("like")
+            ' Backslashes and quotes in a value are escaped, so a value stays a SOQL string literal.
+            Dim value As String = Trim(enumer.Value).Replace("\", "\\").Replace("'", "\'")
             If [like] Then
-                sb.Append(enumer.Key.ToString.Replace("like", "") & " LIKE '%" & Trim(enumer.Value) & "%" & JoinWord)
+                sb.Append(enumer.Key.ToString.Replace("like", "") & " LIKE '%" & value & "%" & JoinWord)
             Else
-                sb.Append(Trim(enumer.Key) & " = '" & Trim(enumer.Value) & JoinWord)
+                sb.Append(Trim(enumer.Key) & " = '" & value & JoinWord)
             End If
 
         End While
-        sb.Length = sb.Length - (Len(JoinWord) - 1)
+        If sb.Length > 0 Then sb.Length = sb.Length - (Len(JoinWord) - 1)
         Return sb.ToString
     End Function
 
         Public Function ToXML() As System.Xml.XmlElement()
-            Dim elements(properties.Count) As System.Xml.XmlElement
+            Dim elements(properties.Count - 1) As System.Xml.XmlElement
             Dim doc As New System.Xml.XmlDocument
             Dim cntr As Integer = 0
             Dim enumer As IDictionaryEnumerator = properties.GetEnumerator

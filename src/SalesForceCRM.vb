@@ -18,8 +18,6 @@ Imports Microsoft.Win32
     Private ConvertedStatus As String = ""
 
     Private LoginParams As CRMParams
-    Private QT As QueryType
-    Private LastFields As String
     Private Enum QueryType
         Find
         Search
@@ -166,12 +164,11 @@ Imports Microsoft.Win32
             If Not e.Error Is Nothing Then
                 If TypeOf e.Error Is SoapException Then 'check if the session has expired
                     Dim sCatch As SoapException = TryCast(e.Error, SoapException)
-                    If sCatch.Code.Name = "INVALID_SESSION_ID" Then Exit Sub
-                Else
-                    LastException = e.Error
-                    LastError = UnknownError
-                    RaiseResponse("", e.UserState)
+                    If sCatch.Code.Name = "INVALID_SESSION_ID" Then LoginSync(LoginParams)
                 End If
+                LastException = e.Error
+                LastError = UnknownError
+                RaiseResponse("", e.UserState)
                 Exit Sub
             End If
             sa = e.Result
@@ -319,13 +316,12 @@ Imports Microsoft.Win32
         Dim retstr As String = ""
         Dim qstr As String
 
-        QT = QueryType.Find
         For i = 0 To 1
             Try
                 Dim requestid = FindParams.Remove("RequestID")
                 Dim type = FindParams.Remove("type").ToLower
                 qstr = "select ID FROM " & type & " WHERE " & FindParams.ToWhereParams(False)
-                sf.queryAsync(qstr, requestid)
+                sf.queryAsync(qstr, New Object() {requestid, QueryType.Find, ""})
                 Return "ASYNC"
             Catch sCatch As SoapException
                 If sCatch.Code.Name = "INVALID_SESSION_ID" And i = 0 Then
@@ -388,14 +384,13 @@ Imports Microsoft.Win32
         Dim retstr As String = ""
 
         Try
-            lcr = e.Result
-
             If Not e.Error Is Nothing Then
                 LastException = e.Error
                 LastError = UnknownError
                 retstr = ""
                 Exit Try
             End If
+            lcr = e.Result
 
             If lcr(0).success Then
                 retstr = lcr(0).contactId
@@ -457,12 +452,12 @@ Imports Microsoft.Win32
         Dim sr As SalesForce.SaveResult()
         Dim retstr As String = ""
         Try
-            sr = e.Result
             If Not e.Error Is Nothing Then
                 LastError = UnknownError
                 LastException = e.Error
                 Exit Try
             End If
+            sr = e.Result
 
             If sr(0).success Then
                 retstr = sr(0).id
@@ -519,8 +514,6 @@ Imports Microsoft.Win32
         Dim qstr, fields As String
         Dim retstr As String = ""
 
-        QT = QueryType.Search
-
         For i = 0 To 1
             Try
                 Dim requestid As String = SearchParams.Remove("requestid")
@@ -549,8 +542,7 @@ Imports Microsoft.Win32
                 End If
 
                 qstr = "SELECT " & fields & " FROM " & type & " WHERE " & wparams
-                LastFields = fields
-                sf.queryAsync(qstr, requestid)
+                sf.queryAsync(qstr, New Object() {requestid, QueryType.Search, fields})
                 Return "ASYNC"
             Catch sCatch As SoapException
                 If sCatch.Code.Name = "INVALID_SESSION_ID" And i = 0 Then
@@ -651,6 +643,7 @@ Imports Microsoft.Win32
         If key IsNot Nothing Then
             SFDCAssignmentRuleId = CStr(key.GetValue("SFDCAssignmentRuleId", ""))
             SFDCEmailHeader = key.GetValue("SFDCTriggerUserEmail", "").ToString().ToLower()
+            key.Close()
         End If
     End Sub
 
@@ -659,9 +652,8 @@ Imports Microsoft.Win32
         Dim retstr As String = ""
 
         Try
-            lr = e.Result
-
             If e.Error Is Nothing Then
+                lr = e.Result
                 If lr.passwordExpired Then
                     LastError = PasswordExpired
                     retstr = ""
@@ -729,10 +721,15 @@ Imports Microsoft.Win32
 
     Public Function LoginSync(ByVal LoginParams As CRMParams) As Boolean
         Dim lr As SalesForce.LoginResult
+        ' The headers that the last login set up are carried to the new session.
+        Dim headers As SalesForce.SforceService = sf
 
         sf = New SalesForce.SforceService
 
         Try
+            If LoginParams("sandbox").Length > 0 Then
+                sf.Url = "https://test.salesforce.com/services/Soap/u/20.0"
+            End If
             sf.Timeout = 60000
             Me.LoginParams = LoginParams
             Dim requestid = LoginParams.Remove("RequestID")
@@ -746,6 +743,10 @@ Imports Microsoft.Win32
             sf.Url = lr.serverUrl
             sf.SessionHeaderValue = New SalesForce.SessionHeader()
             sf.SessionHeaderValue.sessionId = lr.sessionId
+            If headers IsNot Nothing Then
+                sf.AssignmentRuleHeaderValue = headers.AssignmentRuleHeaderValue
+                sf.EmailHeaderValue = headers.EmailHeaderValue
+            End If
 
             Return True
         Catch ex As Exception
@@ -762,12 +763,15 @@ Imports Microsoft.Win32
         Dim qr As SalesForce.QueryResult
         Dim retstr As String
         Dim i, j, k As Integer
+        ' Each query carries its request id, type and fields, so queries in flight together keep their own.
+        Dim state() As Object = e.UserState
+        Dim QT As QueryType = state(1), LastFields As String = state(2)
 
         Try
-            qr = e.Result
             retstr = ""
 
             If e.Error Is Nothing Then
+                qr = e.Result
                 If QT = QueryType.Find Then
                     If qr.size > 0 Then
                         retstr = qr.records(0).Id
@@ -780,7 +784,7 @@ Imports Microsoft.Win32
                         Dim ChatParams As StringBuilder = New StringBuilder()
                         ChatParams.AppendLine("count:" & qr.size.ToString)
                         ChatParams.AppendLine("fields:" & LastFields)
-                        For i = 0 To CInt(qr.size - 1)
+                        For i = 0 To qr.records.Length - 1
                             Dim sf0 As SalesForce.sObject = qr.records(i)
                             Dim mytype As String = sf0.Any(0).InnerText
                             Dim myline As String = mytype
@@ -815,7 +819,7 @@ Imports Microsoft.Win32
             LastException = ex
             retstr = ""
         End Try
-        RaiseResponse(retstr, e.UserState)
+        RaiseResponse(retstr, state(0))
     End Sub
 
 

@@ -73,6 +73,17 @@ Public Class SalesforceTests
         Assert.Equal(id, s.Answer(s.Crm.Find(Session.Params("Type:Lead", "LastName:" & last, "Company:Acme"))))
         Assert.Equal("", s.Answer(s.Crm.Find(Session.Params("Type:Lead", "LastName:" & Session.Unique("None")))))
         Assert.StartsWith("[5]", s.Crm.LastError)
+        Dim quoted As String = Create("Type:Lead", "LastName:O'" & last, "Company:Acme")
+        Assert.Equal(quoted, s.Answer(s.Crm.Find(Session.Params("Type:Lead", "LastName:O'" & last))))
+    End Sub
+
+    <Fact> Public Sub Find_AndSearch_InFlightTogether_KeepTheirForms()
+        Dim last As String = Session.Unique("Two")
+        Dim id As String = Create("Type:Lead", "LastName:" & last, "Company:Acme")
+        Assert.Equal("ASYNC", s.Crm.Find(Session.Params("Type:Lead", "LastName:" & last)))
+        Dim answers() As String = {s.Answer(s.Crm.Search(Session.Params("Type:Lead", "Value:" & last))), s.Answer("ASYNC")}
+        Assert.Contains(id, answers)
+        Assert.Contains(answers, Function(a) a.StartsWith("count:1"))
     End Sub
 
     <Fact> Public Sub Search_DefaultValue_FindsAContactByItsAccountName()
@@ -91,6 +102,16 @@ Public Class SalesforceTests
         Create("Type:Lead", "FirstName:B", "LastName:" & last, "Company:Acme")
         Dim res() As String = Session.Lines(s.Answer(s.Crm.Search(Session.Params("Type:Lead", "Fields:firstname,company", "lastname:" & last, "firstnamelike:b", "useor:n"))))
         Assert.Equal(New String() {"count:1", "fields:firstname,company", "item0:B,Acme"}, res)
+    End Sub
+
+    <Fact> Public Sub Search_MoreThanOneBatch_ListsTheBatchReturned()
+        Dim last As String = Session.Unique("Big")
+        For i As Integer = 0 To 500
+            Create("Type:Lead", "LastName:" & last, "Company:Acme")
+        Next
+        Dim res() As String = Session.Lines(s.Answer(s.Crm.Search(Session.Params("Type:Lead", "Fields:lastname", "lastname:" & last))))
+        Assert.Equal("count:501", res(0))
+        Assert.Equal(502, res.Length)
     End Sub
 
     <Fact> Public Sub Search_InvalidField_IsInvalidParams()
@@ -120,6 +141,13 @@ Public Class SalesforceTests
         Dim rec As CRMParams = Retrieve("Task", task)
         Assert.Equal(lead, rec("WhoId"))
         Assert.Equal("Completed", rec("Status"))
+    End Sub
+
+    <Fact> Public Sub Create_AfterTheSessionEnded_AnswersEmptyThenWorksAgain()
+        ServerFixture.EndSessions()
+        Assert.Equal("", Create("Type:Lead", "LastName:Late", "Company:Acme"))
+        Assert.Contains("INVALID_SESSION_ID", s.Crm.LastError)
+        Assert.StartsWith("00Q", Create("Type:Lead", "LastName:Late", "Company:Acme"))
     End Sub
 
     <Fact> Public Sub AssignVisit_LogsACompletedTask()
