@@ -68,7 +68,7 @@ Imports System.Text
 
         annot.ownerid = New Owner
         annot.ownerid.Value = userid
-        annot.ownerid.type = EntityName.incident.ToString
+        annot.ownerid.type = EntityName.systemuser.ToString
 
         annot.subject = ChatParams.Item("subject")
         annot.notetext = ChatParams.Item("description")
@@ -1315,8 +1315,8 @@ Imports System.Text
         typename = typename.ToLower
         name = name.ToLower
         ' On a cache miss, every attribute of the entity is loaded in one synchronous metadata
-        ' call. Later lookups on the same entity are then answered from meta_types without a
-        ' server call.
+        ' call. Later lookups of its attributes are then answered from meta_types without a
+        ' server call; a name the entity lacks loads it again, over the cached entries.
         If Not (meta_types.Contains(typename & "_" & name)) Then
             'load metadata for entity type and cache it
             Dim req As New RetrieveEntityRequest
@@ -1329,7 +1329,7 @@ Imports System.Text
             If Not resp Is Nothing Then
                 Dim md As AttributeMetadata
                 For Each md In resp.EntityMetadata.Attributes
-                    meta_types.Add(typename & "_" & md.LogicalName.ToLower, md.AttributeType)
+                    meta_types(typename & "_" & md.LogicalName.ToLower) = md.AttributeType
                 Next
             End If
         End If
