@@ -110,7 +110,7 @@ Exit Sub
         myPamas.AppendLine("Type:" & txtRetType.Text)
         retData = crm.Retrieve(myPamas.ToString)
         If retData.Length > 0 Then
-            arData = retData.Split(vbCrLf)
+            arData = Split(retData, vbCrLf)
             For Each iStr In arData
                 lstRetData.Items.Add(iStr)
             Next
