@@ -169,8 +169,9 @@ Friend NotInheritable Class CrmServer
         Dim rec As New DynamicEntity With {.Name = name}
         For Each p As [Property] In ent.Properties
             CheckAttribute(name, p.Name)
-            If TypeOf p Is OwnerProperty AndAlso DirectCast(p, OwnerProperty).Value.type <> "systemuser" AndAlso DirectCast(p, OwnerProperty).Value.type <> "team" Then
-                Throw Fault("The owner of a record is a systemuser or a team, not a " & DirectCast(p, OwnerProperty).Value.type & ".")
+            Dim owner As OwnerProperty = TryCast(p, OwnerProperty)
+            If owner IsNot Nothing AndAlso owner.Value.type <> "systemuser" AndAlso owner.Value.type <> "team" Then
+                Throw Fault("The owner of a record is a systemuser or a team, not a " & owner.Value.type & ".")
             End If
             rec.Properties(p.Name) = p.Copy()
         Next
