@@ -21,7 +21,7 @@
     Public MustOverride Function Search(ByVal SearchParams As CRMParams) As String
     Public MustOverride Function AssignWebVisit(ByVal ChatParams As CRMParams) As String
     Public MustOverride Function ListEntities() As String
-    Public MustOverride Function DescribeEntity(ByVal DescribeParamas As CRMParams) As String
+    Public MustOverride Function DescribeEntity(ByVal DescribeParams As CRMParams) As String
 
 
     Protected Function BoolToY(ByVal tf As Boolean) As String

@@ -99,29 +99,29 @@ Imports System.Text
     ''' mapped by UnConvertName and typed from metadata. If two keys map to the same attribute,
     ''' such as "email" and "emailaddress1", the later one replaces the earlier.
     ''' </summary>
-    Public Overrides Function Create(ByVal LeadParams As LANRATIX.CRMParams) As String
+    Public Overrides Function Create(ByVal CreateParams As LANRATIX.CRMParams) As String
         Try
             Dim myDE As New Microsoft.Crm.Sdk.DynamicEntity
-            Dim reqid As String = LeadParams.Remove("RequestID")
+            Dim reqid As String = CreateParams.Remove("RequestID")
 
-            myDE.Name = LCase(LeadParams.Remove("type"))
+            myDE.Name = LCase(CreateParams.Remove("type"))
             myDE.Properties = New PropertyCollection()
 
             ' For a contact, leadsource is dropped before mapping, so it never reaches
             ' description, which is where UnConvertName would send it.
             If myDE.Name = "contact" Then
-                LeadParams.Remove("leadsource")
+                CreateParams.Remove("leadsource")
             End If
 
 
             Dim key As String
             Dim newkey As String
-            For Each key In LeadParams.KeyList
+            For Each key In CreateParams.KeyList
                 newkey = UnConvertName(key, myDE.Name)
                 If (myDE.Properties.Contains(newkey)) Then
-                    myDE.Properties(newkey) = CreateProperty(GetPropertyType(newkey, myDE.Name), LeadParams.Item(key), newkey)
+                    myDE.Properties(newkey) = CreateProperty(GetPropertyType(newkey, myDE.Name), CreateParams.Item(key), newkey)
                 Else
-                    myDE.Properties.Add(CreateProperty(GetPropertyType(newkey, myDE.Name), LeadParams.Item(key), newkey))
+                    myDE.Properties.Add(CreateProperty(GetPropertyType(newkey, myDE.Name), CreateParams.Item(key), newkey))
                 End If
             Next
 
@@ -1380,10 +1380,10 @@ Imports System.Text
     Private Function CreateProperty(ByVal crmtype As CrmAttributeType, _
                                     ByVal val As String, _
                                     ByVal name As String) As Microsoft.Crm.Sdk.Property
-        Dim tmp As Decimal
-        Dim tmp2 As Double
-        Dim tmp3 As DateTime
-        Dim tmp4 As Integer
+        Dim decimalValue As Decimal
+        Dim floatValue As Double
+        Dim dateValue As DateTime
+        Dim intValue As Integer
         Select Case crmtype.Value
             Case AttributeType.Boolean
                 ' Only "true", in any letter case, counts as true. Values such as "1", "yes"
@@ -1402,27 +1402,27 @@ Imports System.Text
                 End If
             Case AttributeType.DateTime
                 ' DateTime.TryParse reads the value in the current culture's date format.
-                If DateTime.TryParse(val, tmp3) Then
-                    Return CrmTypes.CreateCrmDateTimeProperty(name, CrmTypes.CreateCrmDateTime(tmp3))
+                If DateTime.TryParse(val, dateValue) Then
+                    Return CrmTypes.CreateCrmDateTimeProperty(name, CrmTypes.CreateCrmDateTime(dateValue))
                 Else
-                    tmp3 = Now
-                    Return CrmTypes.CreateCrmDateTimeProperty(name, CrmTypes.CreateCrmDateTime(tmp3))
+                    dateValue = Now
+                    Return CrmTypes.CreateCrmDateTimeProperty(name, CrmTypes.CreateCrmDateTime(dateValue))
                 End If
             Case AttributeType.Decimal
-                If Decimal.TryParse(val, tmp) Then
-                    Return CrmTypes.CreateCrmDecimalProperty(name, CrmTypes.CreateCrmDecimal(tmp))
+                If Decimal.TryParse(val, decimalValue) Then
+                    Return CrmTypes.CreateCrmDecimalProperty(name, CrmTypes.CreateCrmDecimal(decimalValue))
                 Else
                     Return CrmTypes.CreateCrmDecimalProperty(name, CrmTypes.CreateCrmDecimal(0))
                 End If
             Case AttributeType.Float
-                If Double.TryParse(val, tmp2) Then
-                    Return CrmTypes.CreateCrmFloatProperty(name, CrmTypes.CreateCrmFloat(tmp2))
+                If Double.TryParse(val, floatValue) Then
+                    Return CrmTypes.CreateCrmFloatProperty(name, CrmTypes.CreateCrmFloat(floatValue))
                 Else
                     Return CrmTypes.CreateCrmFloatProperty(name, CrmTypes.CreateCrmFloat(0))
                 End If
             Case AttributeType.Integer
-                If Int32.TryParse(val, tmp4) Then
-                    Return CrmTypes.CreateCrmNumberProperty(name, CrmTypes.CreateCrmNumber(tmp4))
+                If Int32.TryParse(val, intValue) Then
+                    Return CrmTypes.CreateCrmNumberProperty(name, CrmTypes.CreateCrmNumber(intValue))
                 Else
                     Return CrmTypes.CreateCrmNumberProperty(name, CrmTypes.CreateCrmNumber(0))
                 End If
@@ -1439,8 +1439,8 @@ Imports System.Text
             Case AttributeType.Memo
                 Return CrmTypes.CreateStringProperty(name, val)
             Case AttributeType.Money
-                If Decimal.TryParse(val, tmp) Then
-                    Return CrmTypes.CreateCrmMoneyProperty(name, CrmTypes.CreateCrmMoney(tmp))
+                If Decimal.TryParse(val, decimalValue) Then
+                    Return CrmTypes.CreateCrmMoneyProperty(name, CrmTypes.CreateCrmMoney(decimalValue))
                 Else
                     Return CrmTypes.CreateCrmMoneyProperty(name, CrmTypes.CreateCrmMoney(0))
                 End If
@@ -1468,8 +1468,8 @@ Imports System.Text
                 Return New DynamicEntityArrayProperty(name, entities)
 
             Case AttributeType.Picklist
-                If Int32.TryParse(val, tmp4) Then
-                    Return CrmTypes.CreatePicklistProperty(name, CrmTypes.CreatePicklist(tmp4))
+                If Int32.TryParse(val, intValue) Then
+                    Return CrmTypes.CreatePicklistProperty(name, CrmTypes.CreatePicklist(intValue))
                 Else
                     Return CrmTypes.CreatePicklistProperty(name, CrmTypes.CreatePicklist(0))
                 End If
@@ -1477,8 +1477,8 @@ Imports System.Text
                 ' The state is passed on as the raw string.
                 Return CrmTypes.CreateStateProperty(name, val)
             Case AttributeType.Status
-                If Int32.TryParse(val, tmp4) Then
-                    Return CrmTypes.CreateStatusProperty(name, CrmTypes.CreateStatus(tmp4))
+                If Int32.TryParse(val, intValue) Then
+                    Return CrmTypes.CreateStatusProperty(name, CrmTypes.CreateStatus(intValue))
                 Else
                     Return CrmTypes.CreateStatusProperty(name, CrmTypes.CreateStatus(0))
                 End If
@@ -1498,11 +1498,11 @@ Imports System.Text
     ''' type|create|update|read", with the three flags converted by BoolToY. The call is
     ''' synchronous and returns the text directly. Missing metadata gives "" with ItemNotFound.
     ''' </summary>
-    Public Overrides Function DescribeEntity(ByVal DescribeParamas As LANRATIX.CRMParams) As String
+    Public Overrides Function DescribeEntity(ByVal DescribeParams As LANRATIX.CRMParams) As String
         Try
             Dim ds As New RetrieveEntityRequest
             ds.EntityItems = EntityItems.All
-            ds.LogicalName = DescribeParamas.Remove("Type")
+            ds.LogicalName = DescribeParams.Remove("Type")
 
             Dim dr As RetrieveEntityResponse = DirectCast(meta.Execute(ds), RetrieveEntityResponse)
             Dim md As AttributeMetadata

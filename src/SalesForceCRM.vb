@@ -260,16 +260,16 @@ Imports Microsoft.Win32
                     'SOAP can only return entries of one type, xml will contain one record per field
                     ' named with the column name.  Here, we will create a hashtable containing the
                     'local (CRMParams) column name and the xml returned from salesforce
-                    Dim ChatParams As CRMParams = New CRMParams(sa(0).any)
+                    Dim RecordParams As CRMParams = New CRMParams(sa(0).any)
                     If RetrMappings.ContainsKey(type) Then
                         Dim mapping As Hashtable = RetrMappings(type)
                         For Each col As String In mapping.Keys
                             type = col
-                            ChatParams.Rename(col, mapping(col))
+                            RecordParams.Rename(col, mapping(col))
                         Next
                     End If
 
-                    retstr = ChatParams.ToString(vbCrLf)
+                    retstr = RecordParams.ToString(vbCrLf)
                 End If
             Else
                 LastError = ItemNotFound
@@ -353,8 +353,8 @@ Imports Microsoft.Win32
                     Dim qr As SalesForce.QueryResult = sf.query(qstr)
 
                     If qr.size > 0 Then
-                        Dim ChatParams As New CRMParams(qr.records(0).any)
-                        ConvertedStatus = ChatParams("MasterLabel")
+                        Dim StatusParams As New CRMParams(qr.records(0).any)
+                        ConvertedStatus = StatusParams("MasterLabel")
                     Else
                         LastError = ItemNotFound
                         ConvertedStatus = "Closed - Converted"
@@ -594,9 +594,9 @@ Imports Microsoft.Win32
         Return ""
     End Function
 
-    Public Overrides Function DescribeEntity(ByVal DescribeParamas As CRMParams) As String
-        Dim requestid As String = DescribeParamas.Remove("RequestID")
-        Dim type As String = DescribeParamas.Remove("Type")
+    Public Overrides Function DescribeEntity(ByVal DescribeParams As CRMParams) As String
+        Dim requestid As String = DescribeParams.Remove("RequestID")
+        Dim type As String = DescribeParams.Remove("Type")
         For i = 0 To 1
             Try
 
@@ -781,28 +781,27 @@ Imports Microsoft.Win32
                     End If
                 ElseIf QT = QueryType.Search Then
                     If qr.size > 0 Then
-                        Dim ChatParams As StringBuilder = New StringBuilder()
-                        ChatParams.AppendLine("count:" & qr.size.ToString)
-                        ChatParams.AppendLine("fields:" & LastFields)
+                        Dim outstring As StringBuilder = New StringBuilder()
+                        outstring.AppendLine("count:" & qr.size.ToString)
+                        outstring.AppendLine("fields:" & LastFields)
                         For i = 0 To qr.records.Length - 1
-                            Dim sf0 As SalesForce.sObject = qr.records(i)
-                            Dim mytype As String = sf0.Any(0).InnerText
-                            Dim myline As String = mytype
-                            For j = 1 To (sf0.Any.Length - 1)
-                                If sf0.Any(j).ChildNodes.Count > 1 Then
-                                    For k = 0 To (sf0.Any(j).ChildNodes.Count - 1)
-                                        If Not (sf0.Any(j).ChildNodes(k).Name = "sf:type" Or sf0.Any(j).ChildNodes(k).Name = "sf:Id") Then
-                                            myline = myline + "," & sf0.Any(j).ChildNodes(k).InnerText.Replace(",", "%COMMA%").Replace(vbCrLf, "%CRLF%")
+                            Dim record As SalesForce.sObject = qr.records(i)
+                            Dim myline As String = record.Any(0).InnerText
+                            For j = 1 To (record.Any.Length - 1)
+                                If record.Any(j).ChildNodes.Count > 1 Then
+                                    For k = 0 To (record.Any(j).ChildNodes.Count - 1)
+                                        If Not (record.Any(j).ChildNodes(k).Name = "sf:type" Or record.Any(j).ChildNodes(k).Name = "sf:Id") Then
+                                            myline = myline + "," & record.Any(j).ChildNodes(k).InnerText.Replace(",", "%COMMA%").Replace(vbCrLf, "%CRLF%")
                                         End If
                                     Next
                                 Else
-                                    myline = myline + "," & sf0.Any(j).InnerText.Replace(",", "%COMMA%").Replace(vbCrLf, "%CRLF%")
+                                    myline = myline + "," & record.Any(j).InnerText.Replace(",", "%COMMA%").Replace(vbCrLf, "%CRLF%")
                                 End If
                             Next
 
-                            ChatParams.AppendLine("item" & i & ":" & myline)
+                            outstring.AppendLine("item" & i & ":" & myline)
                         Next
-                        retstr = ChatParams.ToString()
+                        retstr = outstring.ToString()
                     Else
                         LastError = ItemNotFound
 

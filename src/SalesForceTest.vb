@@ -21,36 +21,36 @@ Public Class SalesForceTest
         crm = New COMCRM
 
         Dim crmType As COMCRM.CRMType
-        Dim myPamas As New System.Text.StringBuilder
+        Dim myParams As New System.Text.StringBuilder
 
         ' The combo text is matched exactly, so any text other than the two Salesforce entries,
         ' including none, is treated as Dynamics.
         If cboCRM.Text = "Salesforce" Then
-            myPamas.AppendLine("SecurityToken:")
-            myPamas.AppendLine("UserName:" & txtUser.Text)
-            myPamas.AppendLine("Password:" & txtPass.Text)
+            myParams.AppendLine("SecurityToken:")
+            myParams.AppendLine("UserName:" & txtUser.Text)
+            myParams.AppendLine("Password:" & txtPass.Text)
             crmType = COMCRM.CRMType.SalesForce
         ElseIf cboCRM.Text = "Salesforce Sandbox" Then
             ' The sandbox choice ignores the user and password boxes and sends its own fixed
             ' lines.
-            myPamas.AppendLine("SecurityToken:YOUR_SECURITY_TOKEN")
-            myPamas.AppendLine("UserName:integration@sandbox.example")
-            myPamas.AppendLine("Password:YOUR_PASSWORD")
+            myParams.AppendLine("SecurityToken:YOUR_SECURITY_TOKEN")
+            myParams.AppendLine("UserName:integration@sandbox.example")
+            myParams.AppendLine("Password:YOUR_PASSWORD")
             crmType = COMCRM.CRMType.SalesForceSandbox
         Else
-            myPamas.AppendLine("URL:" & txtURL.Text)
-            myPamas.AppendLine("Organization:" & txtOrg.Text)
+            myParams.AppendLine("URL:" & txtURL.Text)
+            myParams.AppendLine("Organization:" & txtOrg.Text)
             ' For Dynamics, an empty user name selects the on-premise type and sends no
             ' credentials.
             If txtUser.Text = "" Then
                 crmType = COMCRM.CRMType.Dynamics4OnPremise
             Else
                 crmType = COMCRM.CRMType.Dynamics4IF
-                myPamas.AppendLine("UserName:" & txtUser.Text)
-                myPamas.AppendLine("Password:" & txtPass.Text)
+                myParams.AppendLine("UserName:" & txtUser.Text)
+                myParams.AppendLine("Password:" & txtPass.Text)
             End If
         End If
-        crm.Init(crmType, myPamas.ToString)
+        crm.Init(crmType, myParams.ToString)
 
         ' The tab control starts disabled, so no tab button can reach crm before a login has
         ' created it.
@@ -64,16 +64,16 @@ Public Class SalesForceTest
 
 
     Private Sub cmdSubmit_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdSubmit.Click
-        Dim myPamas As New System.Text.StringBuilder
+        Dim myParams As New System.Text.StringBuilder
         Dim retID As String
-        myPamas.AppendLine("LastName:" & txtLast.Text)
-        myPamas.AppendLine("Company:" & txtCompany.Text)
-        myPamas.AppendLine("FirstName:" & txtFirst.Text)
-        myPamas.AppendLine("Phone:" & txtPhone.Text)
-        myPamas.AppendLine("Email:" & txtEmail.Text)
-        myPamas.AppendLine("LeadSource:Web")
-        myPamas.AppendLine("Type:Lead")
-        retID = crm.Create(myPamas.ToString)
+        myParams.AppendLine("LastName:" & txtLast.Text)
+        myParams.AppendLine("Company:" & txtCompany.Text)
+        myParams.AppendLine("FirstName:" & txtFirst.Text)
+        myParams.AppendLine("Phone:" & txtPhone.Text)
+        myParams.AppendLine("Email:" & txtEmail.Text)
+        myParams.AppendLine("LeadSource:Web")
+        myParams.AppendLine("Type:Lead")
+        retID = crm.Create(myParams.ToString)
         ' An empty returned ID means the create failed, and LastError holds the reason.
         If retID.Length > 0 Then
             txtResponse.Text = Now & ":  " & retID
@@ -99,16 +99,16 @@ Exit Sub
    
 
     Private Sub cmdRetSubmit_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdRetSubmit.Click
-        Dim myPamas As New System.Text.StringBuilder
+        Dim myParams As New System.Text.StringBuilder
         Dim retData As String
         Dim arData() As String
         Dim iStr As String
 
         MsgBox(Now & " started request")
         lstRetData.Items.Clear()
-        myPamas.AppendLine("ID:" & txtRetID.Text)
-        myPamas.AppendLine("Type:" & txtRetType.Text)
-        retData = crm.Retrieve(myPamas.ToString)
+        myParams.AppendLine("ID:" & txtRetID.Text)
+        myParams.AppendLine("Type:" & txtRetType.Text)
+        retData = crm.Retrieve(myParams.ToString)
         If retData.Length > 0 Then
             arData = Split(retData, vbCrLf)
             For Each iStr In arData
