@@ -82,7 +82,6 @@ Imports System.IO
 
     Public Overrides Function ToString() As String
         Dim sb As New StringBuilder
-        Dim cntr As Integer = 0
         Dim enumer As IDictionaryEnumerator = properties.GetEnumerator
 
         While enumer.MoveNext
@@ -94,7 +93,6 @@ Imports System.IO
 
     Public Overloads Function ToString(ByVal separator As String) As String
         Dim sb As New StringBuilder
-        Dim cntr As Integer = 0
         Dim enumer As IDictionaryEnumerator = properties.GetEnumerator
 
         While enumer.MoveNext
@@ -107,7 +105,6 @@ Imports System.IO
     Public Function ToWhereParams(Optional ByVal UseOr As Boolean = False) As String
         Dim [like] As Boolean = False
         Dim sb As New StringBuilder
-        Dim cntr As Integer = 0
         Dim enumer As IDictionaryEnumerator = properties.GetEnumerator
         Dim JoinWord As String = IIf(UseOr, "' OR ", "' AND ")
         While enumer.MoveNext

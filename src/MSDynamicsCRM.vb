@@ -185,7 +185,6 @@ Imports System.Text
         Dim resp1 As Microsoft.Crm.Sdk.DynamicEntity
         Dim i, j As Integer
         Dim result As String = ""
-        Dim csvcolumns() As String
 
         ' No records gives "" with ItemNotFound and LastException cleared, so callers can tell
         ' "nothing found" apart from a failure.
@@ -341,7 +340,6 @@ Imports System.Text
         Try
 
             Dim qry As New Query.QueryExpression(FindParams.Remove("type"))
-            Dim filter As New Query.FilterExpression
             Dim reqid As String = FindParams.Remove("RequestID")
             LastRetrieved = RetrievedFor.Find
             qry.Criteria = CreateFilter(FindParams)
@@ -1341,7 +1339,6 @@ Imports System.Text
     Private Function CreateFilter(ByRef filt As LANRATIX.CRMParams) As Query.FilterExpression
         Dim fe As New Query.FilterExpression
         Dim key, val As String
-        Dim uselike As Boolean
         Dim co As Query.ConditionOperator
         ' useor is removed before the loop so it never becomes a condition. "y" joins all
         ' conditions with Or; anything else joins them with And. Because filt is passed ByRef

@@ -201,8 +201,6 @@ Imports Microsoft.Win32
 
 
     Public Overrides Function Create(ByVal CreateParams As CRMParams) As String
-        Dim retstr As String
-        retstr = ""
         For i = 0 To 1
             Try
                 Dim sfr As New SalesForce.sObject
@@ -264,7 +262,6 @@ Imports Microsoft.Win32
                     If RetrMappings.ContainsKey(type) Then
                         Dim mapping As Hashtable = RetrMappings(type)
                         For Each col As String In mapping.Keys
-                            type = col
                             RecordParams.Rename(col, mapping(col))
                         Next
                     End If
@@ -284,7 +281,6 @@ Imports Microsoft.Win32
     End Sub
 
     Public Overrides Function Retrieve(ByVal RetParams As CRMParams) As String
-        Dim retstr As String = ""
         For i = 0 To 1
             Try
                 Dim type As String = RetParams("type").ToLower()
@@ -313,7 +309,6 @@ Imports Microsoft.Win32
 #Region "Find Functions"
 
     Public Overrides Function Find(ByVal FindParams As CRMParams) As String
-        Dim retstr As String = ""
         Dim qstr As String
 
         For i = 0 To 1
@@ -411,11 +406,9 @@ Imports Microsoft.Win32
     End Sub
 
     Public Overrides Function ConvertLead(ByVal ConvertParams As CRMParams) As String
-        Dim retstr As String = ""
 
         For i = 0 To 1
             Try
-                Dim sfr As New SalesForce.sObject
                 Dim lcn As New SalesForce.LeadConvert
                 Dim requestid As String = ConvertParams.Remove("RequestID")
 
@@ -512,7 +505,6 @@ Imports Microsoft.Win32
 
     Public Overrides Function Search(ByVal SearchParams As CRMParams) As String
         Dim qstr, fields As String
-        Dim retstr As String = ""
 
         For i = 0 To 1
             Try
