@@ -626,12 +626,6 @@ Imports Microsoft.Win32
         If key Is Nothing Then
             key = Registry.LocalMachine.OpenSubKey("SOFTWARE\\Wow6432Node\\LorlaRo\\Email2DB\\2\\Settings")
         End If
-        If key Is Nothing Then
-            key = Registry.LocalMachine.OpenSubKey("SOFTWARE\\LorlaRo\\Email2DB\\2\\Settings")
-            If key Is Nothing Then
-                key = Registry.LocalMachine.OpenSubKey("SOFTWARE\\Wow6432Node\\LorlaRo\\Email2DB\\2\\Settings")
-            End If
-        End If
         If key IsNot Nothing Then
             SFDCAssignmentRuleId = CStr(key.GetValue("SFDCAssignmentRuleId", ""))
             SFDCEmailHeader = key.GetValue("SFDCTriggerUserEmail", "").ToString().ToLower()
