@@ -14,7 +14,7 @@ Public Class COMCRM
     Public Shared Sub RegisterClass(ByVal t As Type)
         Dim key As RegistryKey
         ' The "B" format gives the GUID in braces, the form used for CLSID key names.
-        Dim keyName As String = "CLSID\\" & t.GUID.ToString("B")
+        Dim keyName As String = "CLSID\" & t.GUID.ToString("B")
 
         ' Opened writable because subkeys and values are added below it.
         key = Registry.ClassesRoot.OpenSubKey(keyName, True)
@@ -52,7 +52,7 @@ Public Class COMCRM
     '</summary>
     <ComUnregisterFunction()> _
     Public Shared Sub UnregisterClass(ByVal t As Type)
-        Dim keyName As String = "CLSID\\" & t.GUID.ToString("B")
+        Dim keyName As String = "CLSID\" & t.GUID.ToString("B")
 
         ' Removes the whole CLSID key, including the Control, MiscStatus, TypeLib and Version
         ' subkeys written by RegisterClass.

@@ -622,9 +622,9 @@ Imports Microsoft.Win32
 #Region "Async Login"
 
     Protected Sub InitSettings()
-        Dim key As RegistryKey = Registry.LocalMachine.OpenSubKey("SOFTWARE\\LorlaRo\\Email2DB\\2\\Settings")
+        Dim key As RegistryKey = Registry.LocalMachine.OpenSubKey("SOFTWARE\LorlaRo\Email2DB\2\Settings")
         If key Is Nothing Then
-            key = Registry.LocalMachine.OpenSubKey("SOFTWARE\\Wow6432Node\\LorlaRo\\Email2DB\\2\\Settings")
+            key = Registry.LocalMachine.OpenSubKey("SOFTWARE\Wow6432Node\LorlaRo\Email2DB\2\Settings")
         End If
         If key IsNot Nothing Then
             SFDCAssignmentRuleId = CStr(key.GetValue("SFDCAssignmentRuleId", ""))
