@@ -2,7 +2,7 @@ Imports System.Text
 Imports System.IO
 <System.Runtime.InteropServices.ComVisible(False)> Public Class CRMParams
 
-    Private Properties As Hashtable
+    Private properties As Hashtable
 
     Public Sub New()
         properties = New Hashtable

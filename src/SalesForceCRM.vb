@@ -102,7 +102,7 @@ Imports Microsoft.Win32
                 ChatParams.Remove("type")
                 ChatParams("Status") = "Completed"
                 Dim requestid = ChatParams.Remove("RequestID")
-                sfr.any = ChatParams.ToXML
+                sfr.Any = ChatParams.ToXML
                 sf.createAsync(New SalesForce.sObject() {sfr}, requestid)
                 Return "ASYNC"
 
@@ -131,7 +131,7 @@ Imports Microsoft.Win32
                 sfr.type = "Task"
                 VisitParams("Status") = "Completed"
                 VisitParams("Type") = "Web Visit"
-                sfr.any = VisitParams.ToXML
+                sfr.Any = VisitParams.ToXML
                 Dim sa As SalesForce.SaveResult() = sf.create(New SalesForce.sObject() {sfr})
 
                 If sa(0).success Then Return sa(0).id
@@ -158,7 +158,7 @@ Imports Microsoft.Win32
         Return ""
     End Function
 
-    Protected Sub createHandle(ByVal sender As Object, ByVal e As Salesforce.createCompletedEventArgs) Handles sf.createCompleted
+    Protected Sub createHandle(ByVal sender As Object, ByVal e As SalesForce.createCompletedEventArgs) Handles sf.createCompleted
         Dim sa As SalesForce.SaveResult() = Nothing
         Try
             If Not e.Error Is Nothing Then
@@ -209,7 +209,7 @@ Imports Microsoft.Win32
                 Dim upsert As Boolean = upsertexternalid.Length > 0
 
                 sfr.type = CreateParams.Remove("type")
-                sfr.any = CreateParams.ToXML
+                sfr.Any = CreateParams.ToXML
                 If upsert Then
                     sf.upsertAsync(upsertexternalid, New SalesForce.sObject() {sfr}, requestid)
                 Else
@@ -234,7 +234,7 @@ Imports Microsoft.Win32
         Return ""
     End Function
 
-    Protected Sub retrieveHandle(ByVal sender As Object, ByVal e As Salesforce.retrieveCompletedEventArgs) Handles sf.retrieveCompleted
+    Protected Sub retrieveHandle(ByVal sender As Object, ByVal e As SalesForce.retrieveCompletedEventArgs) Handles sf.retrieveCompleted
         Dim retstr As String = ""
         Try
 
@@ -258,7 +258,7 @@ Imports Microsoft.Win32
                     'SOAP can only return entries of one type, xml will contain one record per field
                     ' named with the column name.  Here, we will create a hashtable containing the
                     'local (CRMParams) column name and the xml returned from salesforce
-                    Dim RecordParams As CRMParams = New CRMParams(sa(0).any)
+                    Dim RecordParams As CRMParams = New CRMParams(sa(0).Any)
                     If RetrMappings.ContainsKey(type) Then
                         Dim mapping As Hashtable = RetrMappings(type)
                         For Each col As String In mapping.Keys
@@ -348,7 +348,7 @@ Imports Microsoft.Win32
                     Dim qr As SalesForce.QueryResult = sf.query(qstr)
 
                     If qr.size > 0 Then
-                        Dim StatusParams As New CRMParams(qr.records(0).any)
+                        Dim StatusParams As New CRMParams(qr.records(0).Any)
                         ConvertedStatus = StatusParams("MasterLabel")
                     Else
                         LastError = ItemNotFound
@@ -374,7 +374,7 @@ Imports Microsoft.Win32
         Return ConvertedStatus
     End Function
 
-    Protected Sub convertLeadResponse(ByVal obj As Object, ByVal e As Salesforce.convertLeadCompletedEventArgs) Handles sf.convertLeadCompleted
+    Protected Sub convertLeadResponse(ByVal obj As Object, ByVal e As SalesForce.convertLeadCompletedEventArgs) Handles sf.convertLeadCompleted
         Dim lcr() As SalesForce.LeadConvertResult
         Dim retstr As String = ""
 
@@ -441,7 +441,7 @@ Imports Microsoft.Win32
 
 #Region "Update Functions"
 
-    Protected Sub updateResponse(ByVal sb As Object, ByVal e As Salesforce.updateCompletedEventArgs) Handles sf.updateCompleted
+    Protected Sub updateResponse(ByVal sb As Object, ByVal e As SalesForce.updateCompletedEventArgs) Handles sf.updateCompleted
         Dim sr As SalesForce.SaveResult()
         Dim retstr As String = ""
         Try
@@ -477,7 +477,7 @@ Imports Microsoft.Win32
                 sfr.type = UpdateParams.Remove("type")
                 sfr.Id = UpdateParams.Remove("id")
                 Dim requestid = UpdateParams.Remove("RequestID")
-                sfr.any = UpdateParams.ToXML
+                sfr.Any = UpdateParams.ToXML
 
                 sf.updateAsync(New SalesForce.sObject() {sfr}, requestid)
 
@@ -560,7 +560,7 @@ Imports Microsoft.Win32
     Public Overrides Function ListEntities() As String
         For i = 0 To 1
             Try
-                Dim dg As Salesforce.DescribeGlobalResult = sf.describeGlobal
+                Dim dg As SalesForce.DescribeGlobalResult = sf.describeGlobal
 
                 Dim outstring As New StringBuilder
                 For Each s As SalesForce.DescribeGlobalSObjectResult In dg.sobjects
@@ -633,7 +633,7 @@ Imports Microsoft.Win32
         End If
     End Sub
 
-    Protected Sub loginResponse(ByVal obj As Object, ByVal e As Salesforce.loginCompletedEventArgs) Handles sf.loginCompleted
+    Protected Sub loginResponse(ByVal obj As Object, ByVal e As SalesForce.loginCompletedEventArgs) Handles sf.loginCompleted
         Dim lr As SalesForce.LoginResult
         Dim retstr As String = ""
 
@@ -745,7 +745,7 @@ Imports Microsoft.Win32
 
 #Region "Query Functions"
 
-    Protected Sub queryResponse(ByVal obj As Object, ByVal e As Salesforce.queryCompletedEventArgs) Handles sf.queryCompleted
+    Protected Sub queryResponse(ByVal obj As Object, ByVal e As SalesForce.queryCompletedEventArgs) Handles sf.queryCompleted
         Dim qr As SalesForce.QueryResult
         Dim retstr As String
         Dim i, j, k As Integer
@@ -810,7 +810,7 @@ Imports Microsoft.Win32
 
 #End Region
 
-    Private Sub sf_upsertCompleted(ByVal sender As Object, ByVal e As Salesforce.upsertCompletedEventArgs) Handles sf.upsertCompleted
+    Private Sub sf_upsertCompleted(ByVal sender As Object, ByVal e As SalesForce.upsertCompletedEventArgs) Handles sf.upsertCompleted
         Dim sa As SalesForce.UpsertResult() = Nothing
         Try
             If Not e.Error Is Nothing Then
