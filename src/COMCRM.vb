@@ -142,8 +142,7 @@ Public Class COMCRM
     Private Enum DispIDs
         ''' <summary>
         ''' Members count up from 1000, so Version=1001 through DescribeEntity=1017, Response=1014
-        ''' and FatalError=1015. The DispId attributes repeat these numbers as literals, so both
-        ''' must change together.
+        ''' and FatalError=1015. The DispId attributes take these values by name.
         ''' </summary>
         Init = 1000
         Version
@@ -189,11 +188,11 @@ Public Class COMCRM
     Private m_domain As AppDomain
 
     ' Define events the sink can raise and handle
-    <DispId(1014)> Public Event Response(ByVal response As String, ByVal RequestID As String)
+    <DispId(DispIDs.Response)> Public Event Response(ByVal response As String, ByVal RequestID As String)
     ''' <summary>
     ''' Only the exception message is passed to COM clients, not the exception itself.
     ''' </summary>
-    <DispId(1015)> Public Event FatalError(ByVal message As String)
+    <DispId(DispIDs.FatalError)> Public Event FatalError(ByVal message As String)
 
     ' Dictionary to hold the number and order of minimum required parameters for each of the messages
     ' contains the messageType and array of paramnames for each datatype
@@ -243,7 +242,7 @@ Public Class COMCRM
     ''' </summary>
     ''' <value>String containing version as major.minor</value>
     ''' <remarks></remarks>
-    <DispId(1001)> _
+    <DispId(DispIDs.Version)> _
     Public Function Version() As String
         Dim ver As Version = Me.GetType().Assembly.GetName().Version
         Version = String.Format("{0}.{1}", ver.Major, ver.Minor)
@@ -258,7 +257,7 @@ Public Class COMCRM
     ''' The component is currently pluggable and relies on a common specification
     ''' Currently supported are SalesForce and MS Dynamics v4</remarks>
     ''' <returns>Returns true if connected to the CRM (overall app world true) else false</returns>
-    <DispId(1000)> _
+    <DispId(DispIDs.Init)> _
     Public Function Init(ByVal ConnectionType As CRMType, ByVal params As String) As Boolean
         ' Type must be set before InitParamSpecs runs, because the Login entry in the table
         ' depends on it.
@@ -314,7 +313,7 @@ Public Class COMCRM
     ''' If ID IS blank = invalid params error 3 
     ''' </value>
     ''' <returns>String containing params</returns>
-    <DispId(1002)> _
+    <DispId(DispIDs.Retrieve)> _
     Public Function Retrieve(ByVal params As String) As String
         ' Every public call follows the same pattern: error 1 and an empty string when not
         ' connected, error 3 and an empty string when required parameters are missing.
@@ -347,7 +346,7 @@ Public Class COMCRM
     ''' type=contact,email= will search for contacts with matching emails</remarks>
     ''' <value></value>
     ''' <returns></returns>
-    <DispId(1011)> _
+    <DispId(DispIDs.Find)> _
     Public Function Find(ByVal params As String) As String
         If Not IsConnected() Then
             SetError(CRMError.NotConnected)
@@ -380,7 +379,7 @@ Public Class COMCRM
     ''' </value>
     ''' <returns>returns the items as specified by the params
     ''' </returns>
-    <DispId(1013)> _
+    <DispId(DispIDs.Search)> _
     Public Function Search(ByVal params As String, Optional ByVal Start As Integer = 1, Optional ByVal Count As Integer = 0) As String
         If Not IsConnected() Then
             SetError(CRMError.NotConnected)
@@ -410,7 +409,7 @@ Public Class COMCRM
     ''' All new entries name/value pairs in CRM 
     ''' </value>
     ''' <returns>Returns the id number of the newly created item</returns>
-    <DispId(1003)> _
+    <DispId(DispIDs.Create)> _
     Public Function Create(ByVal params As String) As String
         If Not IsConnected() Then
             SetError(CRMError.NotConnected)
@@ -439,7 +438,7 @@ Public Class COMCRM
     ''' in the object for updating</remarks>
     ''' <value>Any name value pairs</value>
     ''' <returns>Return error 5 if item not found error 6 if item deleted</returns>
-    <DispId(1005)> _
+    <DispId(DispIDs.Update)> _
     Public Function Update(ByVal params As String) As String
         If Not IsConnected() Then
             SetError(CRMError.NotConnected)
@@ -466,7 +465,7 @@ Public Class COMCRM
     ''' <remarks></remarks>
     ''' <value></value>
     ''' <returns>Return id of the contact</returns>
-    <DispId(1004)> _
+    <DispId(DispIDs.ConvertLead)> _
     Public Function ConvertLead(ByVal params As String) As String
         If Not IsConnected() Then
             SetError(CRMError.NotConnected)
@@ -495,7 +494,7 @@ Public Class COMCRM
     ''' <remarks>This builds up the note entry to be entered into CRM</remarks>
     ''' <value></value>
     ''' <returns>no error is returned as done automatically</returns>
-    <DispId(1006)> _
+    <DispId(DispIDs.AssignChat)> _
     Public Function AssignChat(ByVal params As String) As String
         If Not IsConnected() Then
             SetError(CRMError.NotConnected)
@@ -522,7 +521,7 @@ Public Class COMCRM
     ''' </summary>
     ''' <param name="params">params require subject and id</param>
     ''' <value>Returns status of request if fails returns empty Str</value>
-    <DispId(1007)> _
+    <DispId(DispIDs.AssignVisit)> _
     Public Function AssignVisit(ByVal params As String) As String
         If Not IsConnected() Then
             SetError(CRMError.NotConnected)
@@ -550,7 +549,7 @@ Public Class COMCRM
     ''' <remarks>
     ''' Provides a blind interface to the CRM to act as a type definition for crm 
     ''' </remarks>
-    <DispId(1017)> _
+    <DispId(DispIDs.DescribeEntity)> _
     Public Function DescribeEntity(ByVal params As String) As String
         If Not IsConnected() Then
             SetError(CRMError.NotConnected)
@@ -572,7 +571,7 @@ Public Class COMCRM
     ''' <summary>
     ''' Used to define the list of objects that can be described by the component or for custom programming
     ''' </summary>
-    <DispId(1016)> _
+    <DispId(DispIDs.ListEntities)> _
     Public Function ListEntities() As String
         If Not IsConnected() Then
             SetError(CRMError.NotConnected)
@@ -592,7 +591,7 @@ Public Class COMCRM
     ''' </summary>
     ''' <param name="params">CRM params formatted params</param>
     ''' <remarks>Returns more detailed info so for a contact provides company etc.</remarks>
-    <DispId(1008)> _
+    <DispId(DispIDs.RetrieveDetails)> _
     Public Function RetrieveDetails(ByVal params As String) As String
         If Not IsConnected() Then
             SetError(CRMError.NotConnected)
@@ -663,7 +662,7 @@ Public Class COMCRM
     ''' <summary>
     ''' Return a boolean true if there is a current connection to the CRM
     ''' </summary>
-    <DispId(1012)> _
+    <DispId(DispIDs.IsConnected)> _
     Public Function IsConnected() As Boolean
         Return Connected
     End Function
@@ -671,7 +670,7 @@ Public Class COMCRM
     ''' <summary>
     ''' Return the text of the last error
     ''' </summary>
-    <DispId(1009)> _
+    <DispId(DispIDs.LastError)> _
     Public Function LastError() As String
         Try
             ' NoError is 0, so any positive value is an error.
@@ -728,7 +727,7 @@ Public Class COMCRM
     ''' Returns the last error number 
     ''' </summary>
     ''' <returns></returns>
-    <DispId(1010)> _
+    <DispId(DispIDs.LastErrorNumber)> _
     Public Function LastErrorNumber() As CRMError
         ' Returns the stored number, which is 0 (NoError) before any call has set an error.
         LastErrorNumber = LastCRMError
