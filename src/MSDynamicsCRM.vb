@@ -182,7 +182,7 @@ Imports System.Text
 
     Private Function HandleRetrieveMultiple(ByRef rmr As RetrieveMultipleResponse) As String
         Dim respcount As Integer = rmr.BusinessEntityCollection.BusinessEntities.Count
-        Dim resp1 As Microsoft.Crm.Sdk.DynamicEntity
+        Dim entity As Microsoft.Crm.Sdk.DynamicEntity
         Dim i, j As Integer
         Dim result As String = ""
 
@@ -195,10 +195,10 @@ Imports System.Text
         Else
             If LastRetrieved = RetrievedFor.Find Then
 
-                resp1 = TryCast(rmr.BusinessEntityCollection.BusinessEntities(0), Microsoft.Crm.Sdk.DynamicEntity)
+                entity = TryCast(rmr.BusinessEntityCollection.BusinessEntities(0), Microsoft.Crm.Sdk.DynamicEntity)
                 ' For Find, only the key of the first match is returned. The key attribute is
                 ' the entity name plus "id", e.g. "lead" gives "leadid".
-                result = TryCast(resp1.Item(resp1.Name & "id"), Key).Value.ToString
+                result = TryCast(entity.Item(entity.Name & "id"), Key).Value.ToString
             ElseIf LastRetrieved = RetrievedFor.Search Then
 
                 'hash each record's field list
@@ -208,7 +208,6 @@ Imports System.Text
                 ' order. For example, "item0:v1,,v3" means the record has no value for the
                 ' second column.
                 st.AppendLine("count:" & respcount)
-                resp1 = TryCast(rmr.BusinessEntityCollection.BusinessEntities(0), Microsoft.Crm.Sdk.DynamicEntity)
 
                 ' hash serves only as a set. The union of property names across the emitted
                 ' records becomes the column list, because records can carry different
@@ -219,8 +218,8 @@ Imports System.Text
                 ' Above 100 it runs from 0 to 100, which is 101 records, while "count:" still
                 ' reports the full total.
                 For i = 0 To IIf(respcount > 100, 100, respcount - 1)
-                    resp1 = TryCast(rmr.BusinessEntityCollection.BusinessEntities(i), Microsoft.Crm.Sdk.DynamicEntity)
-                    For Each s As String In FieldsToCSVString(resp1).Split(",")
+                    entity = TryCast(rmr.BusinessEntityCollection.BusinessEntities(i), Microsoft.Crm.Sdk.DynamicEntity)
+                    For Each s As String In FieldsToCSVString(entity).Split(",")
                         hash(s) = Nothing
                     Next
 
@@ -234,19 +233,19 @@ Imports System.Text
                 'emit each entity's requested fields
                 For i = 0 To IIf(respcount > 100, 100, respcount - 1)
                     st.Append("item" & i & ":")
-                    resp1 = TryCast(rmr.BusinessEntityCollection.BusinessEntities(i), Microsoft.Crm.Sdk.DynamicEntity)
+                    entity = TryCast(rmr.BusinessEntityCollection.BusinessEntities(i), Microsoft.Crm.Sdk.DynamicEntity)
                     Try
 
                         ' The first column has no leading comma, and a record that lacks it
                         ' appends nothing. Each later column starts with a comma even when
                         ' missing, so positions stay aligned with the "fields:" line.
-                        st.Append(TypeToString(resp1.Properties(fields(0))))
+                        st.Append(TypeToString(entity.Properties(fields(0))))
                     Catch ex As System.Collections.Generic.KeyNotFoundException
 
                     End Try
                     For j = 1 To UBound(fields)
                         Try
-                            st.Append(("," & TypeToString(resp1.Properties(fields(j)))))
+                            st.Append("," & TypeToString(entity.Properties(fields(j))))
                         Catch ex2 As System.Collections.Generic.KeyNotFoundException
 
                             st.Append(",")
@@ -263,7 +262,7 @@ Imports System.Text
     End Function
 
     Private Function HandleRetrieve(ByVal br As RetrieveResponse) As String
-        Dim resp1 As Microsoft.Crm.Sdk.DynamicEntity
+        Dim entity As Microsoft.Crm.Sdk.DynamicEntity
         Dim key As String
         Dim newkey As String
         Dim result As String = ""
@@ -271,19 +270,19 @@ Imports System.Text
             result = ""
             LastError = COMCRM.CRMError.ItemNotFound
         Else
-            resp1 = DirectCast(br.BusinessEntity, Microsoft.Crm.Sdk.DynamicEntity)
+            entity = DirectCast(br.BusinessEntity, Microsoft.Crm.Sdk.DynamicEntity)
 
             ' In update mode each caller field replaces the retrieved property of the same
             ' mapped name, e.g. "email" replaces emailaddress1. Attributes not passed in are
             ' written back with the values just read from the server.
             If LastRetrieved = RetrievedFor.Update Then
                 For Each key In LastUpdateParams.KeyList
-                    newkey = UnConvertName(key, resp1.Name)
-                    If resp1.Properties.Contains(newkey) Then resp1.Properties.Remove(newkey)
-                    resp1.Properties.Add(CreateProperty(GetPropertyType(newkey, resp1.Name), LastUpdateParams.Item(key), newkey))
+                    newkey = UnConvertName(key, entity.Name)
+                    If entity.Properties.Contains(newkey) Then entity.Properties.Remove(newkey)
+                    entity.Properties.Add(CreateProperty(GetPropertyType(newkey, entity.Name), LastUpdateParams.Item(key), newkey))
                 Next
                 Dim tcd As New Microsoft.Crm.SdkTypeProxy.TargetUpdateDynamic()
-                tcd.Entity = resp1
+                tcd.Entity = entity
                 Dim cndm As New Microsoft.Crm.SdkTypeProxy.UpdateRequest()
                 cndm.Target = tcd
 
@@ -292,7 +291,7 @@ Imports System.Text
                 LastUpdateParams = Nothing
                 Return "ASYNC"
             Else
-                result = EntityToString(resp1)
+                result = EntityToString(entity)
             End If
         End If
         Return result
@@ -360,13 +359,13 @@ Imports System.Text
         Dim result As String = ""
         Try
 
-            Dim TargetCCon As New TargetCreateContact()
-            TargetCCon.Contact = e.Entity
-            Dim ClmRequest As New CreateRequest()
-            ClmRequest.Target = TargetCCon
+            Dim TargetContact As New TargetCreateContact()
+            TargetContact.Contact = e.Entity
+            Dim ContactRequest As New CreateRequest()
+            ContactRequest.Target = TargetContact
             ' Sent under the same RequestID, so the contact creation answers the original
             ' ConvertLead call.
-            crm.ExecuteAsync(ClmRequest, RequestID)
+            crm.ExecuteAsync(ContactRequest, RequestID)
             result = "ASYNC"
         Catch ex As Exception
             LastError = COMCRM.CRMError.UnknownError

@@ -441,7 +441,7 @@ Imports Microsoft.Win32
 
 #Region "Update Functions"
 
-    Protected Sub updateResponse(ByVal sb As Object, ByVal e As SalesForce.updateCompletedEventArgs) Handles sf.updateCompleted
+    Protected Sub updateResponse(ByVal sender As Object, ByVal e As SalesForce.updateCompletedEventArgs) Handles sf.updateCompleted
         Dim sr As SalesForce.SaveResult()
         Dim retstr As String = ""
         Try
